@@ -1,0 +1,83 @@
+Imports System.Windows.Forms
+
+Public Class ModeSelect1
+    Private Sub ModeSelect1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim p, h, w, c As Integer
+
+        Me.MdiParent = MainMDI
+
+        If WizardFlag = False Then
+            Me.AcceptButton = btnOK
+            Me.CancelButton = btnCancel
+            btnWizBack.Visible = False
+            btnWizCancel.Visible = False
+            btnWiznext.Visible = False
+            btnOK.Visible = True
+            btnCancel.Visible = True
+        Else
+            Me.AcceptButton = btnWiznext
+            Me.CancelButton = btnWizCancel
+            btnOK.Visible = False
+            btnCancel.Visible = False
+            btnWizBack.Visible = True
+            btnWizCancel.Visible = True
+            btnWiznext.Visible = True
+            btnWiznext.Location = New Point(460, 270)
+            btnWizBack.Location = New Point(380, 270)
+            btnWizCancel.Location = New Point(300, 270)
+        End If
+
+        w = MainMDI.Width - MainMDI.ClientSize.Width
+        h = MainMDI.Height - MainMDI.ClientSize.Height
+        c = Math.Round((MainMDI.Width - w - Me.Width) / 2, 0)
+        p = Math.Round((MainMDI.Height - h - Me.Height) / 2, 0)
+        Me.Left = c
+        Me.Top = p
+
+        If MainMDI.norberel.SelectedMode = 255 Then
+            opCounter.Checked = True
+        Else
+            opVelocity.Checked = True
+        End If
+    End Sub
+
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If opCounter.Checked = True Then
+            MainMDI.norberel.SelectedMode = 255
+        Else
+            MainMDI.norberel.SelectedMode = 0
+        End If
+
+        If MainMDI.norberel.SelectedMode = 255 Then
+            MsgBox("Counter Mode Selected")
+        Else
+            MsgBox("Velocity Mode Selected")
+        End If
+        Me.Close()
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
+    Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click
+        If opCounter.Checked = True Then
+            MainMDI.norberel.SelectedMode = 255
+        Else
+            MainMDI.norberel.SelectedMode = 0
+        End If
+        Me.Close()
+        NoOfCM5.Show()
+    End Sub
+
+    Private Sub btnWizBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWizBack.Click
+        Me.Close()
+        Wizard14.Show()
+    End Sub
+
+    Private Sub btnWizCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWizCancel.Click
+        Me.Close()
+        WizardFlag = False
+    End Sub
+
+End Class

@@ -1,0 +1,36 @@
+Public Class Wizard14
+
+
+    Private Sub Wizard14_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        Dim TitleHeight, BorderWidth, MDIWidth, ChildWidth As Int32
+        Dim MDIHeight, ChildHeight, HOff, VOff As Int32
+
+        Me.MdiParent = MainMDI
+        Me.AcceptButton = btnWiznext : Me.CancelButton = btnWizCancel
+        TitleHeight = MainMDI.Width - MainMDI.ClientSize.Width
+        BorderWidth = MainMDI.Height - MainMDI.ClientSize.Height
+        MDIWidth = MainMDI.Width - TitleHeight
+        ChildWidth = Me.Width
+        MDIHeight = MainMDI.Height - BorderWidth
+        ChildHeight = Me.Height
+        ' Centres the form in the MDI parent, the same way as SiteSelect2.
+        HOff = (Int(MDIWidth - ChildWidth)) / 2
+        VOff = (Int(MDIHeight - ChildHeight)) / 2
+        Me.Left = HOff
+        Me.Top = VOff
+
+    End Sub
+    Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click
+        ' The flag is set before ModeSelect1 is shown. Screens that read it in Load, as
+        ' SiteSelect2 does, then show their wizard buttons.
+        WizardFlag = True
+        Me.Close()
+        ModeSelect1.Show()
+    End Sub
+    Private Sub btnWizCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWizCancel.Click
+        Me.Close()
+        ' Clearing the flag returns later screens to standalone mode.
+        WizardFlag = False
+    End Sub
+End Class
