@@ -90,7 +90,7 @@ Public Class CMSelect15
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' After selecting value updating in the project and showing
-        MainMDI.norberel.SelectedCM() = Val(cmbNoOfCM.Text)
+        MainMDI.norberel.SelectedCM = Val(cmbNoOfCM.Text)
         MsgBox("You Have Selected " & MainMDI.norberel.SelectedCM & " Current Meter(s)")
         Me.Close()
     End Sub
@@ -102,7 +102,7 @@ Public Class CMSelect15
 
     Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click
         ' Stores the count without a confirmation box, then opens the next wizard step.
-        MainMDI.norberel.SelectedCM() = Val(cmbNoOfCM.Text)
+        MainMDI.norberel.SelectedCM = Val(cmbNoOfCM.Text)
         Me.Close()
         DisplayKeyboard13.Show()
 

@@ -60,6 +60,39 @@ Module Module1
     Public Const DOWNLOAD_DATESELECIVE As Byte = 3
     Public StartDate As String
     Public EndDate As String
+
+    ' Bridge state shared by NORBERELParameters, MainMDI and WizardEnd16.
+    Public HID_UART_STATUS As Integer
+    Public HID_UART_HANDLE As IntPtr
+    Public HID_UART_SERIAL As String
+    Public HID_UART_DESCRIPTION As String
+    Public HID_UART_RxQBytes As Integer
+    Private HandleOpen As Boolean = False
+
+    ''' <summary>
+    ''' Tells the user which communication error a bridge status code means.
+    ''' </summary>
+    Public Sub ParseReturnCodes(ByVal status As Integer)
+        Select Case status
+            Case &H1 : MsgBox("Communication Error: Device Not Found")
+            Case &H2 : MsgBox("Communication Error: Invalid Device Handle")
+            Case &H12 : MsgBox("Communication Error: Read Timed Out")
+            Case &H13 : MsgBox("Communication Error: Write Timed Out")
+            Case Else : MsgBox("Communication Error, Status Code: &H" & Hex(status))
+        End Select
+    End Sub
+
+    Public Sub SaveOpenHandleStatus()
+        HandleOpen = True
+    End Sub
+
+    ''' <summary>
+    ''' Closes the bridge handle through the library if it is open, and records that it is closed.
+    ''' </summary>
+    Public Sub CloseAndSaveHandleStatus()
+        If HandleOpen Then HidUart_Close(HID_UART_HANDLE)
+        HandleOpen = False
+    End Sub
     ''' <summary>
     ''' True if any character codes below 32 or above 127; 127 itself passes, and an empty string
     ''' returns False.

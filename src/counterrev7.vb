@@ -49,7 +49,7 @@ Public Class CounterRev7
         End If
 
         ' By this point the text is a whole number from 1 to 999, so "250" stores 250.
-        MainMDI.norberel.CounterSetRev() = Val(txtCounterSetRev.Text)
+        MainMDI.norberel.CounterSetRev = Val(txtCounterSetRev.Text)
         MsgBox("Counter Revolutions Updated Successfully")
         Me.Close()
 

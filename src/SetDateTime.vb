@@ -1,0 +1,41 @@
+''' <summary>
+''' Shows the logger's clock beside the PC's and sets the logger's to the PC's.
+''' </summary>
+Public Class SetDateTime
+
+    Private Sub SetDateTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim bd_width, bd_height As Integer
+
+        Me.MdiParent = MainMDI
+        Me.AcceptButton = btnSetTime
+        Me.CancelButton = btnClose
+
+        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
+        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = (MainMDI.Width - bd_width - Me.Width) / 2
+        Me.Top = (MainMDI.Height - bd_height - Me.Height) / 2
+
+        ShowTimes()
+    End Sub
+
+    ''' <summary>
+    ''' Both in the logger's form, DD/MM/YY - HH:MM:SS.
+    ''' </summary>
+    Private Sub ShowTimes()
+        lblDeviceTime.Text = MainMDI.norberel.GetDateandTime
+        lblPCTime.Text = Format(Now, "dd/MM/yy - HH:mm:ss")
+    End Sub
+
+    Private Sub btnSetTime_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetTime.Click
+        If MainMDI.norberel.SyncDateandTime Then
+            MsgBox("Device Date & Time Updated Successfully")
+        Else
+            MsgBox("Failed To Update Device Date & Time!")
+        End If
+        ShowTimes()
+    End Sub
+
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+End Class
