@@ -179,6 +179,10 @@ Public Class CMCalibration11
         Me.Close()
     End Sub
 
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Close()
+    End Sub
+
     ''' <summary>
     ''' Same checks and storing as OK, then opens the next wizard step.
     ''' </summary>

@@ -744,7 +744,7 @@ Loop1:
             'start is last download pointer , end is present pointer
             'calculate number of packets
             If (MemoryPointerCurrent - MemoryPointerLastDownload) > 0 Then
-                nop = ((MemoryPointerCurrent - MemoryPointerLastDownload) >> 8) + 1
+                nop = (MemoryPointerCurrent >> 8) - (MemoryPointerLastDownload >> 8) + 1
             Else
                 nop = 0
                 Return False
@@ -773,7 +773,7 @@ Loop1:
             If Not GetDataRange(sm, em) Then Return False
 
             If (em - sm) > 0 Then
-                nop = ((em - sm) >> 8) + 1
+                nop = (em >> 8) - (sm >> 8) + 1
             Else
                 nop = 0
                 Return False
