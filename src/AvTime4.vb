@@ -10,6 +10,8 @@ Public Class AvTime4
         Dim lef As Integer
         Dim topp As Integer
 
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If (WizardFlag = False) Then

@@ -8,6 +8,8 @@ Public Class CMCalibration10
         Dim modalHeight As Integer
 
         'setting parent form
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         ' WizardFlag picks the button set. Enter and Esc are bound to whichever pair is visible,

@@ -1,6 +1,8 @@
 Public Class CMCalibration11
 
     Private Sub CMCalibration11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         MdiParent = MainMDI
         Dim borderWidth, borderheight, leftPos, topPos As Integer
 

@@ -7,6 +7,8 @@ Public Class CMCalibration12
         Dim TopPos As Integer
 
         ' As an MDI child, Left and Top below are relative to the MainMDI client area.
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         ' In wizard mode the Next, Back and Cancel buttons replace OK and Cancel and are moved
         ' into their place.

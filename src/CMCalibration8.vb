@@ -6,6 +6,8 @@ Public Class CMCalibration8
         Dim Left As Integer
         Dim Top As Integer
 
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

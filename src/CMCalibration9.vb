@@ -4,6 +4,8 @@
 ''' </summary>
 Public Class CMCalibration9
     Private Sub CMCalibration9_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Dim norberel_width, norberel_height As Integer
         Dim LeftWithinMDI As Integer

@@ -5,6 +5,8 @@ Public Class CMSelect15
     ''' </summary>
     Private Sub CMSelect15_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'make this form as MDI child
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Dim bd_width As Integer
         Dim bd_height As Integer

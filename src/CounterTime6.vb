@@ -28,6 +28,8 @@ Public Class CounterTime6
     Private Sub CounterTime6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim h, w, x, y As Integer
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

@@ -11,6 +11,8 @@ Public Class DisplayKeyboard13
         Dim FrameY As Integer
 
         'Set the Windows up
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

@@ -4,6 +4,8 @@ Public Class ModeSelect1
     Private Sub ModeSelect1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim p, h, w, c As Integer
 
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

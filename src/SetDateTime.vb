@@ -6,6 +6,8 @@ Public Class SetDateTime
     Private Sub SetDateTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnSetTime
         Me.CancelButton = btnClose

@@ -12,6 +12,8 @@ Public Class SiteSelect2
 
         ' The MDI parent is set before positioning, so Left and Top are relative to the parent's
         ' client area.
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

@@ -6,6 +6,8 @@ Public Class Wizard14
         Dim TitleHeight, BorderWidth, MDIWidth, ChildWidth As Int32
         Dim MDIHeight, ChildHeight, HOff, VOff As Int32
 
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnWiznext : Me.CancelButton = btnWizCancel
         TitleHeight = MainMDI.Width - MainMDI.ClientSize.Width

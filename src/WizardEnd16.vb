@@ -8,6 +8,8 @@ Public Class WizardEnd16
 
         ' Set before positioning so Left and Top are measured inside the main window's client
         ' area.
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnWiznext
         Me.CancelButton = btnWizCancel

@@ -5,6 +5,8 @@ Public Class CounterRev7
     ''' </summary>
     Private Sub CounterRev7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'make this form as MDI child
+        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
+        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnCancel
