@@ -3,6 +3,13 @@
 ''' by WizardFlag.
 ''' </summary>
 Public Class AvTime4
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub AvTime4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim borderWidth As Integer
@@ -10,8 +17,6 @@ Public Class AvTime4
         Dim lef As Integer
         Dim topp As Integer
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If (WizardFlag = False) Then

@@ -1,4 +1,11 @@
 Public Class CMCalibration10
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub CMCalibration10_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
@@ -8,8 +15,6 @@ Public Class CMCalibration10
         Dim modalHeight As Integer
 
         'setting parent form
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         ' WizardFlag picks the button set. Enter and Esc are bound to whichever pair is visible,

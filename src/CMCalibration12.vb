@@ -1,4 +1,11 @@
 Public Class CMCalibration12
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub CMCalibration12_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim TitleBarWidth As Integer
@@ -7,8 +14,6 @@ Public Class CMCalibration12
         Dim TopPos As Integer
 
         ' As an MDI child, Left and Top below are relative to the MainMDI client area.
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         ' In wizard mode the Next, Back and Cancel buttons replace OK and Cancel and are moved
         ' into their place.

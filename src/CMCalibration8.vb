@@ -1,4 +1,11 @@
 Public Class CMCalibration8
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub CMCalibration8_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Height As Integer
@@ -6,8 +13,6 @@ Public Class CMCalibration8
         Dim Left As Integer
         Dim Top As Integer
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

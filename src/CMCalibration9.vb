@@ -3,9 +3,14 @@
 ''' settings as scaled integers and shown here as decimals.
 ''' </summary>
 Public Class CMCalibration9
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
     Private Sub CMCalibration9_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Dim norberel_width, norberel_height As Integer
         Dim LeftWithinMDI As Integer

@@ -1,12 +1,17 @@
 Public Class CMSelect15
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
     ''' <summary>
     ''' Serves both standalone and as a wizard step. WizardFlag picks which buttons show and which
     ''' ones Enter and Esc trigger.
     ''' </summary>
     Private Sub CMSelect15_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'make this form as MDI child
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Dim bd_width As Integer
         Dim bd_height As Integer

@@ -1,4 +1,11 @@
 Public Class CounterTime6
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If Not (IsNumeric(txtCounterSetTime.Text)) Then
             MsgBox("Only Numeric Value Between 1 and 999 Acceptable", MsgBoxStyle.OkOnly)
@@ -28,8 +35,6 @@ Public Class CounterTime6
     Private Sub CounterTime6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim h, w, x, y As Integer
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

@@ -3,6 +3,13 @@
 ''' step.
 ''' </summary>
 Public Class DisplayKeyboard13
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub DisplayKeyboard13_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Xoffset As Integer
@@ -11,8 +18,6 @@ Public Class DisplayKeyboard13
         Dim FrameY As Integer
 
         'Set the Windows up
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

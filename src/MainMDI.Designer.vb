@@ -244,7 +244,6 @@ Partial Class MainMDI
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(606, 512)
         Me.Controls.Add(Me.pbdownload)
         Me.Controls.Add(Me.MenuStrip1)

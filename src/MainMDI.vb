@@ -253,6 +253,12 @@ errhandler:
     Private Sub HelpToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpToolStripMenuItem.Click
         ' A relative path, resolved against the current working directory and opened with the
         ' shell's default viewer for PDF.
-        System.Diagnostics.Process.Start("Users Manual.pdf")
+        Try
+            System.Diagnostics.Process.Start("Users Manual.pdf")
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            ' Mono's shell execute fails on a document without reaching the desktop's opener, so
+            ' the file is handed to that opener directly.
+            System.Diagnostics.Process.Start("xdg-open", """Users Manual.pdf""")
+        End Try
     End Sub
 End Class

@@ -1,11 +1,16 @@
 Imports System.Windows.Forms
 
 Public Class ModeSelect1
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
     Private Sub ModeSelect1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim p, h, w, c As Integer
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

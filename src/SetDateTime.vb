@@ -2,12 +2,17 @@
 ''' Shows the logger's clock beside the PC's and sets the logger's to the PC's.
 ''' </summary>
 Public Class SetDateTime
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub SetDateTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnSetTime
         Me.CancelButton = btnClose

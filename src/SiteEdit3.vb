@@ -3,12 +3,17 @@
 ''' SiteSelect2's Edit Sites button, which sets CalledFromSiteSelect first.
 ''' </summary>
 Public Class SiteEdit3
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub SiteEdit3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel

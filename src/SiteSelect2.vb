@@ -3,6 +3,13 @@
 ''' and Cancel. WizardFlag, read in Load, decides which.
 ''' </summary>
 Public Class SiteSelect2
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
 
     Private Sub SiteSelect1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -12,8 +19,6 @@ Public Class SiteSelect2
 
         ' The MDI parent is set before positioning, so Left and Top are relative to the parent's
         ' client area.
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then

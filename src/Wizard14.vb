@@ -1,4 +1,11 @@
 Public Class Wizard14
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
 
     Private Sub Wizard14_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -6,8 +13,6 @@ Public Class Wizard14
         Dim TitleHeight, BorderWidth, MDIWidth, ChildWidth As Int32
         Dim MDIHeight, ChildHeight, HOff, VOff As Int32
 
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnWiznext : Me.CancelButton = btnWizCancel
         TitleHeight = MainMDI.Width - MainMDI.ClientSize.Width

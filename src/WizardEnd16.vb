@@ -1,4 +1,11 @@
 Public Class WizardEnd16
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
 
     Private Sub WizardEnd16_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim GWidth As Integer
@@ -8,8 +15,6 @@ Public Class WizardEnd16
 
         ' Set before positioning so Left and Top are measured inside the main window's client
         ' area.
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnWiznext
         Me.CancelButton = btnWizCancel

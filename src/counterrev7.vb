@@ -1,12 +1,17 @@
 Public Class CounterRev7
+    Public Sub New()
+        InitializeComponent()
+        ' Mono shows an MDI child only when it is one before its window is made; the assignment
+        ' in Load then finds it already set.
+        Me.MdiParent = MainMDI
+    End Sub
+
     ''' <summary>
     ''' Always standalone. WizardFlag is not checked, so the wizard buttons stay hidden as set in
     ''' the designer.
     ''' </summary>
     Private Sub CounterRev7_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'make this form as MDI child
-        ' Under Mono, setting MdiParent here raises Load again; that inner Load stops at once.
-        If Me.MdiParent IsNot Nothing Then Exit Sub
         Me.MdiParent = MainMDI
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnCancel

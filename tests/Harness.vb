@@ -53,6 +53,14 @@ Friend Module Harness
     End Sub
 
     ''' <summary>
+    ''' Clicks a button and lets the UI handle what the click queued, as between a user's clicks.
+    ''' </summary>
+    Public Sub Press(ByVal button As Button)
+        button.PerformClick()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' Waits, with the UI running, until a message box with this text has come and gone.
     ''' </summary>
     Public Sub ExpectMessage(ByVal text As String)
@@ -66,7 +74,7 @@ Friend Module Harness
 
     ''' <summary>
     ''' A parameter block laid out as PutParameters builds it: two meters in velocity mode,
-    ''' averaging time 30 s, multipliers 0.5, eight site names.
+    ''' averaging time 30 s, multipliers 0.5, limits 99.99, eight site names.
     ''' </summary>
     Public Function NewBlock() As Byte()
         Dim block(255) As Byte
@@ -76,6 +84,7 @@ Friend Module Harness
             For eq As Integer = 0 To 2
                 block(32 + 16 * m + 4 * eq) = &H13 : block(33 + 16 * m + 4 * eq) = &H88
             Next
+            block(44 + 16 * m) = &H27 : block(45 + 16 * m) = &HF : block(46 + 16 * m) = &H27 : block(47 + 16 * m) = &HF
         Next
         For s As Integer = 0 To 7
             Array.Copy(Text.Encoding.ASCII.GetBytes(("SITE " & (s + 1)).PadRight(16)), 0, block, 112 + 16 * s, 16)

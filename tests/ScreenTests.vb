@@ -177,7 +177,6 @@ Public Class ScreenTests
                   Control(Of TextBox)(screen, "txtEq1Constant").Text = "-0.25"
                   Control(Of TextBox)(screen, "txtEq1Limit").Text = "12.5"
                   Control(Of TextBox)(screen, "txtEq2Multiplier").Text = "0.75"
-                  Control(Of TextBox)(screen, "txtEq2Limit").Text = "50"
                   Control(Of Button)(screen, "btnOK").PerformClick()
                   ExpectMessage("Calibration Equations Updated")
                   Assert.Equal(2, Stored("NoOfEquationsCM" & meter))
