@@ -26,6 +26,8 @@ Namespace C1.C1Excel
                     Dim row = If(target.GetRow(cell.Key.Item1), target.CreateRow(cell.Key.Item1))
                     Dim value As Object = cell.Value.Value
                     If value Is Nothing Then Continue For
+                    ' A Single keeps its own 7 digits, not the binary tail a Double would show.
+                    If TypeOf value Is Single Then value = CDec(value)
                     If TypeOf value Is String OrElse Not IsNumeric(value) Then
                         row.CreateCell(cell.Key.Item2).SetCellValue(value.ToString())
                     Else
