@@ -67,8 +67,9 @@ Public Module SLABHIDTOUART
     End Function
 
     Public Function HidUart_FlushBuffers(ByVal device As IntPtr, ByVal flushTransmit As Integer, ByVal flushReceive As Integer) As Integer
-        If flushReceive <> 0 And Status(device) = 0 Then ReplyQueue.Clear()
-        Return Status(device)
+        Dim result As Integer = Status(device)
+        If result = 0 And flushReceive <> 0 Then ReplyQueue.Clear()
+        Return result
     End Function
 
     Public Function HidUart_SetUartConfig(ByVal device As IntPtr, ByVal baudRate As UInt32, ByVal dataBits As Byte, ByVal parity As Byte, ByVal stopBits As Byte, ByVal flowControl As Byte) As Integer
