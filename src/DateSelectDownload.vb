@@ -6,16 +6,13 @@ Imports System.IO
 Public Class DateSelectDownload
     Public Sub New()
         InitializeComponent()
-        ' Mono shows an MDI child only when it is one before its window is made; the assignment
-        ' in Load then finds it already set.
+        ' Mono shows an MDI child only when it is one before its window is made.
         Me.MdiParent = MainMDI
     End Sub
-
 
     Private Sub DateSelectDownload_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
-        Me.MdiParent = MainMDI
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel
 

@@ -4,16 +4,13 @@
 Public Class SetDateTime
     Public Sub New()
         InitializeComponent()
-        ' Mono shows an MDI child only when it is one before its window is made; the assignment
-        ' in Load then finds it already set.
+        ' Mono shows an MDI child only when it is one before its window is made.
         Me.MdiParent = MainMDI
     End Sub
-
 
     Private Sub SetDateTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
-        Me.MdiParent = MainMDI
         Me.AcceptButton = btnSetTime
         Me.CancelButton = btnClose
 

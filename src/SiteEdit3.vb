@@ -5,16 +5,13 @@
 Public Class SiteEdit3
     Public Sub New()
         InitializeComponent()
-        ' Mono shows an MDI child only when it is one before its window is made; the assignment
-        ' in Load then finds it already set.
+        ' Mono shows an MDI child only when it is one before its window is made.
         Me.MdiParent = MainMDI
     End Sub
-
 
     Private Sub SiteEdit3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim bd_width, bd_height As Integer
 
-        Me.MdiParent = MainMDI
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel
 
