@@ -85,7 +85,7 @@ Public Class CMCalibration10
                 grpboxEQ1.Visible = True
                 grpboxEQ2.Visible = False
                 grpboxEQ3.Visible = False
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 ' A single equation covers the whole range up to 99.99, so its upper limit is
                 ' fixed.
                 txtEq1Limit.ReadOnly = True
@@ -111,7 +111,7 @@ Public Class CMCalibration10
         txtEq3Constant.Text = FormatNumber((MainMDI.norberel.Constant3ForCM3 / 10000), 4, TriState.True, TriState.UseDefault, TriState.UseDefault)
 
         ' Limits are stored times 100, so a stored 2550 shows as 25.50.
-        txtEq1Limit.Text = FormatNumber((MainMDI.norberel.Limit1CM3 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
+        If MainMDI.norberel.NoOfEquationsCM3 <> 1 Then txtEq1Limit.Text = FormatNumber((MainMDI.norberel.Limit1CM3 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
         txtEq2Limit.Text = FormatNumber((MainMDI.norberel.Limit2CM3 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
 
     End Sub
@@ -124,7 +124,7 @@ Public Class CMCalibration10
                 grpboxEQ3.Visible = False
                 ' Setting this text also fires txtEq1Limit_TextChanged, which copies 99.99 into
                 ' the lower limit of equation 2.
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 1
                 txtEq1Limit.ReadOnly = False
@@ -173,19 +173,18 @@ Public Class CMCalibration10
 
         'Saving values
 
-        MainMDI.norberel.Multiplier1ForCM3 = CUShort(Val(txtEq1Multiplier.Text) * 10000)
-        ' Hidden equations are written too, taking whatever their text boxes hold, which is the
-        ' loaded value unless it was edited.
-        MainMDI.norberel.Multiplier2ForCM3 = CUShort(Val(txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM3 = CUShort(Val(txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Multiplier1ForCM3 = CUShort(CDbl(txtEq1Multiplier.Text) * 10000)
+        ' Hidden equations are not checked, so they are not written and keep their stored values.
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM3 = CUShort(CDbl(txtEq2Multiplier.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM3 = CUShort(CDbl(txtEq3Multiplier.Text) * 10000)
 
         ' Constants use a signed Short, so 0.9999 becomes 9999 and -0.9999 becomes -9999.
-        MainMDI.norberel.Constant1ForCM3 = CShort(Val(txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM3 = CShort(Val(txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM3 = CShort(Val(txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM3 = CShort(CDbl(txtEq1Constant.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM3 = CShort(CDbl(txtEq2Constant.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM3 = CShort(CDbl(txtEq3Constant.Text) * 10000)
 
-        MainMDI.norberel.Limit1CM3 = CUShort(Val(txtEq1Limit.Text) * 100)
-        MainMDI.norberel.Limit2CM3 = CUShort(Val(txtEq2Limit.Text) * 100)
+        MainMDI.norberel.Limit1CM3 = CUShort(CDbl(txtEq1Limit.Text) * 100)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM3 = CUShort(CDbl(txtEq2Limit.Text) * 100)
 
         ' Index 0 to 2 maps to 1 to 3 equations.
         MainMDI.norberel.NoOfEquationsCM3 = CByte(cmbNoOfEquations.SelectedIndex + 1)
@@ -218,16 +217,16 @@ Public Class CMCalibration10
 
         'Saving values
 
-        MainMDI.norberel.Multiplier1ForCM3 = CUShort(Val(txtEq1Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier2ForCM3 = CUShort(Val(txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM3 = CUShort(Val(txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Multiplier1ForCM3 = CUShort(CDbl(txtEq1Multiplier.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM3 = CUShort(CDbl(txtEq2Multiplier.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM3 = CUShort(CDbl(txtEq3Multiplier.Text) * 10000)
 
-        MainMDI.norberel.Constant1ForCM3 = CShort(Val(txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM3 = CShort(Val(txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM3 = CShort(Val(txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM3 = CShort(CDbl(txtEq1Constant.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM3 = CShort(CDbl(txtEq2Constant.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM3 = CShort(CDbl(txtEq3Constant.Text) * 10000)
 
-        MainMDI.norberel.Limit1CM3 = CUShort(Val(txtEq1Limit.Text) * 100)
-        MainMDI.norberel.Limit2CM3 = CUShort(Val(txtEq2Limit.Text) * 100)
+        MainMDI.norberel.Limit1CM3 = CUShort(CDbl(txtEq1Limit.Text) * 100)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM3 = CUShort(CDbl(txtEq2Limit.Text) * 100)
 
         MainMDI.norberel.NoOfEquationsCM3 = CByte(cmbNoOfEquations.SelectedIndex + 1)
 

@@ -63,7 +63,7 @@ Public Class CMCalibration11
                 grpboxEQ1.Visible = True
                 grpboxEQ2.Visible = False
                 grpboxEQ3.Visible = False
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 2
                 cmbNoOfEquations.SelectedIndex = 1
@@ -87,7 +87,7 @@ Public Class CMCalibration11
         txtEq3Constant.Text = FormatNumber(MainMDI.norberel.Constant3ForCM4 / 10000, 4, TriState.True)
         ' Setting these raises TextChanged, which copies each limit into the next equation's lower
         ' bound.
-        txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM4 / 100, 2, TriState.True)
+        If MainMDI.norberel.NoOfEquationsCM4 <> 1 Then txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM4 / 100, 2, TriState.True)
         txtEq2Limit.Text = FormatNumber(MainMDI.norberel.Limit2CM4 / 100, 2, TriState.True)
     End Sub
 
@@ -101,7 +101,7 @@ Public Class CMCalibration11
                 grpboxEQ3.Visible = False
                 ' With one equation it covers the whole range up to 99.99, so the limit is fixed
                 ' and locked.
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 1
                 txtEq1Limit.ReadOnly = False
@@ -168,17 +168,17 @@ Public Class CMCalibration11
             End If
         End If
 
-        ' Reverse of the load scaling: "0.2500" * 10000 = 2500, "12.50" * 100 = 1250. Val reads
-        ' '.' as the decimal point whatever the culture.
-        MainMDI.norberel.Multiplier1ForCM4 = Val(txtEq1multiplier.Text) * 10000
-        ' Hidden equations are stored from their boxes as well.
-        MainMDI.norberel.Multiplier2ForCM4 = Val(txtEq2Multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier3ForCM4 = Val(txtEq3Multiplier.Text) * 10000
-        MainMDI.norberel.Constant1ForCM4 = Val(txtEq1Constant.Text) * 10000
-        MainMDI.norberel.Constant2ForCM4 = Val(txtEq2Constant.Text) * 10000
-        MainMDI.norberel.Constant3ForCM4 = Val(txtEq3Constant.Text) * 10000
-        MainMDI.norberel.Limit1CM4 = Val(txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM4 = Val(txtEq2Limit.Text) * 100
+        ' Reverse of the load scaling: "0.2500" * 10000 = 2500, "12.50" * 100 = 1250. CDbl reads
+        ' the culture's decimal separator, as FormatNumber wrote it.
+        MainMDI.norberel.Multiplier1ForCM4 = CDbl(txtEq1multiplier.Text) * 10000
+        ' Hidden equations keep their stored values.
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM4 = CDbl(txtEq2Multiplier.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM4 = CDbl(txtEq3Multiplier.Text) * 10000
+        MainMDI.norberel.Constant1ForCM4 = CDbl(txtEq1Constant.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM4 = CDbl(txtEq2Constant.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM4 = CDbl(txtEq3Constant.Text) * 10000
+        MainMDI.norberel.Limit1CM4 = CDbl(txtEq1Limit.Text) * 100
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM4 = CDbl(txtEq2Limit.Text) * 100
         ' Combo index 0-2 maps to an equation count of 1-3.
         MainMDI.norberel.NoOfEquationsCM4 = cmbNoOfEquations.SelectedIndex + 1
 
@@ -231,14 +231,14 @@ Public Class CMCalibration11
             End If
         End If
 
-        MainMDI.norberel.Multiplier1ForCM4 = Val(txtEq1multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier2ForCM4 = Val(txtEq2Multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier3ForCM4 = Val(txtEq3Multiplier.Text) * 10000
-        MainMDI.norberel.Constant1ForCM4 = Val(txtEq1Constant.Text) * 10000
-        MainMDI.norberel.Constant2ForCM4 = Val(txtEq2Constant.Text) * 10000
-        MainMDI.norberel.Constant3ForCM4 = Val(txtEq3Constant.Text) * 10000
-        MainMDI.norberel.Limit1CM4 = Val(txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM4 = Val(txtEq2Limit.Text) * 100
+        MainMDI.norberel.Multiplier1ForCM4 = CDbl(txtEq1multiplier.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM4 = CDbl(txtEq2Multiplier.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM4 = CDbl(txtEq3Multiplier.Text) * 10000
+        MainMDI.norberel.Constant1ForCM4 = CDbl(txtEq1Constant.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM4 = CDbl(txtEq2Constant.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM4 = CDbl(txtEq3Constant.Text) * 10000
+        MainMDI.norberel.Limit1CM4 = CDbl(txtEq1Limit.Text) * 100
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM4 = CDbl(txtEq2Limit.Text) * 100
         MainMDI.norberel.NoOfEquationsCM4 = cmbNoOfEquations.SelectedIndex + 1
         ' More than four meters means the next meter's calibration follows; otherwise the wizard
         ' goes on to AvTime4.

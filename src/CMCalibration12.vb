@@ -66,7 +66,7 @@ Public Class CMCalibration12
                 grpboxEQ1.Visible = True
                 grpboxEQ2.Visible = False
                 grpboxEQ3.Visible = False
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 2
                 cmbNoOfEquations.SelectedIndex = 1
@@ -90,7 +90,7 @@ Public Class CMCalibration12
         txtEq3Constant.Text = FormatNumber((MainMDI.norberel.Constant3ForCM5 / 10000), 4, TriState.True, TriState.UseDefault, TriState.UseDefault)
 
         ' Limits are held in hundredths, e.g. 9999 is shown as 99.99.
-        txtEq1Limit.Text = FormatNumber((MainMDI.norberel.Limit1CM5 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
+        If MainMDI.norberel.NoOfEquationsCM5 <> 1 Then txtEq1Limit.Text = FormatNumber((MainMDI.norberel.Limit1CM5 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
         txtEq2Limit.Text = FormatNumber((MainMDI.norberel.Limit2CM5 / 100), 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
 
     End Sub
@@ -103,7 +103,7 @@ Public Class CMCalibration12
                 grpboxEQ3.Visible = False
                 ' With one equation it covers the whole range, so its upper limit is fixed at
                 ' 99.99 and cannot be edited.
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 1 'Index of Item 2
                 txtEq1Limit.ReadOnly = False
@@ -147,21 +147,20 @@ Public Class CMCalibration12
             If Not CheckInputNumericConstant(txtEq3Constant.Text, 0, 0.9999, "Equation3 Constant") Then Exit Sub
 
         End If
-        ' Values are stored as scaled integers, e.g. a multiplier of 0.1234 is saved as 1234. All
-        ' three equations are written even when some groups are hidden, so hidden boxes keep the
-        ' values loaded at startup.
-        MainMDI.norberel.Multiplier1ForCM5 = Val(txtEq1multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier2ForCM5 = Val(txtEq2Multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier3ForCM5 = Val(txtEq3Multiplier.Text) * 10000
+        ' Values are stored as scaled integers, e.g. a multiplier of 0.1234 is saved as 1234. Only
+        ' the equations shown are written; hidden ones keep their stored values.
+        MainMDI.norberel.Multiplier1ForCM5 = CDbl(txtEq1multiplier.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM5 = CDbl(txtEq2Multiplier.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM5 = CDbl(txtEq3Multiplier.Text) * 10000
 
-        MainMDI.norberel.Constant1ForCM5 = Val(txtEq1Constant.Text) * 10000
-        MainMDI.norberel.Constant2ForCM5 = Val(txtEq2Constant.Text) * 10000
-        MainMDI.norberel.Constant3ForCM5 = Val(txtEq3Constant.Text) * 10000
+        MainMDI.norberel.Constant1ForCM5 = CDbl(txtEq1Constant.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM5 = CDbl(txtEq2Constant.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM5 = CDbl(txtEq3Constant.Text) * 10000
 
         ' Limits are stored in hundredths, e.g. 12.34 is saved as 1234. The Equation 3 limit is
         ' neither checked nor stored.
-        MainMDI.norberel.Limit1CM5 = Val(txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM5 = Val(txtEq2Limit.Text) * 100
+        MainMDI.norberel.Limit1CM5 = CDbl(txtEq1Limit.Text) * 100
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM5 = CDbl(txtEq2Limit.Text) * 100
         ' SelectedIndex 0 to 2 maps to an equation count of 1 to 3.
         MainMDI.norberel.NoOfEquationsCM5 = cmbNoOfEquations.SelectedIndex + 1
 
@@ -188,16 +187,16 @@ Public Class CMCalibration12
             If Not CheckInputNumericConstant(txtEq3Constant.Text, 0, 0.9999, "Equation3 Constant") Then Exit Sub
 
         End If
-        MainMDI.norberel.Multiplier1ForCM5 = Val(txtEq1multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier2ForCM5 = Val(txtEq2Multiplier.Text) * 10000
-        MainMDI.norberel.Multiplier3ForCM5 = Val(txtEq3Multiplier.Text) * 10000
+        MainMDI.norberel.Multiplier1ForCM5 = CDbl(txtEq1multiplier.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM5 = CDbl(txtEq2Multiplier.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM5 = CDbl(txtEq3Multiplier.Text) * 10000
 
-        MainMDI.norberel.Constant1ForCM5 = Val(txtEq1Constant.Text) * 10000
-        MainMDI.norberel.Constant2ForCM5 = Val(txtEq2Constant.Text) * 10000
-        MainMDI.norberel.Constant3ForCM5 = Val(txtEq3Constant.Text) * 10000
+        MainMDI.norberel.Constant1ForCM5 = CDbl(txtEq1Constant.Text) * 10000
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM5 = CDbl(txtEq2Constant.Text) * 10000
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM5 = CDbl(txtEq3Constant.Text) * 10000
 
-        MainMDI.norberel.Limit1CM5 = Val(txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM5 = Val(txtEq2Limit.Text) * 100
+        MainMDI.norberel.Limit1CM5 = CDbl(txtEq1Limit.Text) * 100
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM5 = CDbl(txtEq2Limit.Text) * 100
         MainMDI.norberel.NoOfEquationsCM5 = cmbNoOfEquations.SelectedIndex + 1
         ' The next wizard step is opened before this form closes.
         AvTime4.Show()

@@ -64,7 +64,7 @@ Public Class CMCalibration8
                 Me.grpboxEQ1.Visible = True
                 Me.grpboxEQ2.Visible = False
                 Me.grpboxEQ3.Visible = False
-                Me.txtEq1Limit.Text = "99.99"
+                Me.txtEq1Limit.Text = FormatNumber(99.99, 2)
                 Me.txtEq1Limit.ReadOnly = True
             Case 2
                 Me.cmbNoOfEquations.SelectedIndex = 1
@@ -88,7 +88,7 @@ Public Class CMCalibration8
         Me.txtEq3Constant.Text = FormatNumber(MainMDI.norberel.Constant3ForCM1 / 10000, 4, TriState.True, TriState.UseDefault, TriState.UseDefault)
         ' Setting this text raises txtEq1Limit_TextChanged, which copies the value into the lower
         ' limit of equation 2.
-        Me.txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM1 / 100, 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
+        If MainMDI.norberel.NoOfEquationsCM1 <> 1 Then Me.txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM1 / 100, 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
         Me.txtEq2Limit.Text = FormatNumber(MainMDI.norberel.Limit2CM1 / 100, 2, TriState.True, TriState.UseDefault, TriState.UseDefault)
 
     End Sub
@@ -101,7 +101,7 @@ Public Class CMCalibration8
                 Me.grpboxEQ3.Visible = False
                 ' With one equation the only range runs up to 99.99, the top of the checked limit
                 ' range, so the limit is fixed and locked.
-                Me.txtEq1Limit.Text = "99.99"
+                Me.txtEq1Limit.Text = FormatNumber(99.99, 2)
                 Me.txtEq1Limit.ReadOnly = True
             Case 1
                 Me.txtEq1Limit.ReadOnly = False
@@ -161,18 +161,18 @@ Public Class CMCalibration8
         ' limit in 1/100 steps. For example, 0.5 becomes 5000. The checked ranges fit the casts: a
         ' multiplier of 0.0001 to 1 gives 1 to 10000 for CUShort, and a constant of 0 to 0.9999
         ' gives 0 to 9999 for CShort, which keeps a leading minus.
-        MainMDI.norberel.Multiplier1ForCM1 = CUShort(Val(Me.txtEq1multiplier.Text) * 10000)
-        ' Equations 2 and 3 are written back even when hidden and unchecked. Their boxes still
-        ' hold the values loaded on open, so stored data is kept.
-        MainMDI.norberel.Multiplier2ForCM1 = CUShort(Val(Me.txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM1 = CUShort(Val(Me.txtEq3Multiplier.Text) * 10000)
-        MainMDI.norberel.Constant1ForCM1 = CShort(Val(Me.txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM1 = CShort(Val(Me.txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM1 = CShort(Val(Me.txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Multiplier1ForCM1 = CUShort(CDbl(Me.txtEq1multiplier.Text) * 10000)
+        ' Equations 2 and 3 are written back only when shown and checked; hidden ones keep their
+        ' stored values.
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM1 = CUShort(CDbl(Me.txtEq2Multiplier.Text) * 10000)
+        If Me.grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM1 = CUShort(CDbl(Me.txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM1 = CShort(CDbl(Me.txtEq1Constant.Text) * 10000)
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM1 = CShort(CDbl(Me.txtEq2Constant.Text) * 10000)
+        If Me.grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM1 = CShort(CDbl(Me.txtEq3Constant.Text) * 10000)
         ' For example, a limit of 25.5 gives 2550. Equation 3 has no stored limit; its box keeps
         ' the designer text 99.99.
-        MainMDI.norberel.Limit1CM1 = Val(Me.txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM1 = Val(Me.txtEq2Limit.Text) * 100
+        MainMDI.norberel.Limit1CM1 = CDbl(Me.txtEq1Limit.Text) * 100
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM1 = CDbl(Me.txtEq2Limit.Text) * 100
         ' An index of 0 to 2 maps to 1 to 3 equations.
         MainMDI.norberel.NoOfEquationsCM1 = Me.cmbNoOfEquations.SelectedIndex + 1
         MsgBox("Calibration Equations Updated")
@@ -215,14 +215,14 @@ Public Class CMCalibration8
             End If
         End If
 
-        MainMDI.norberel.Multiplier1ForCM1 = CUShort(Val(Me.txtEq1multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier2ForCM1 = CUShort(Val(Me.txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM1 = CUShort(Val(Me.txtEq3Multiplier.Text) * 10000)
-        MainMDI.norberel.Constant1ForCM1 = CShort(Val(Me.txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM1 = CShort(Val(Me.txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM1 = CShort(Val(Me.txtEq3Constant.Text) * 10000)
-        MainMDI.norberel.Limit1CM1 = Val(Me.txtEq1Limit.Text) * 100
-        MainMDI.norberel.Limit2CM1 = Val(Me.txtEq2Limit.Text) * 100
+        MainMDI.norberel.Multiplier1ForCM1 = CUShort(CDbl(Me.txtEq1multiplier.Text) * 10000)
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM1 = CUShort(CDbl(Me.txtEq2Multiplier.Text) * 10000)
+        If Me.grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM1 = CUShort(CDbl(Me.txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM1 = CShort(CDbl(Me.txtEq1Constant.Text) * 10000)
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM1 = CShort(CDbl(Me.txtEq2Constant.Text) * 10000)
+        If Me.grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM1 = CShort(CDbl(Me.txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Limit1CM1 = CDbl(Me.txtEq1Limit.Text) * 100
+        If Me.grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM1 = CDbl(Me.txtEq2Limit.Text) * 100
         MainMDI.norberel.NoOfEquationsCM1 = Me.cmbNoOfEquations.SelectedIndex + 1
         ' With more than one meter the next step calibrates the second meter; otherwise it skips
         ' ahead.

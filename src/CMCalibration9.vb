@@ -73,7 +73,7 @@ Public Class CMCalibration9
                 grpboxEQ2.Visible = False
                 grpboxEQ3.Visible = False
                 ' With one equation its upper limit is read-only.
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 2
                 cmbNoOfEquations.SelectedIndex = 1
@@ -96,7 +96,7 @@ Public Class CMCalibration9
         txtEq1Constant.Text = FormatNumber(MainMDI.norberel.Constant1ForCM2 / 10000, 4, TriState.True)
         txtEq2Constant.Text = FormatNumber(MainMDI.norberel.Constant2ForCM2 / 10000, 4, TriState.True)
         txtEq3Constant.Text = FormatNumber(MainMDI.norberel.Constant3ForCM2 / 10000, 4, TriState.True)
-        txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM2 / 100, 2, TriState.True)
+        If MainMDI.norberel.NoOfEquationsCM2 <> 1 Then txtEq1Limit.Text = FormatNumber(MainMDI.norberel.Limit1CM2 / 100, 2, TriState.True)
         txtEq2Limit.Text = FormatNumber(MainMDI.norberel.Limit2CM2 / 100, 2, TriState.True)
     End Sub
 
@@ -107,7 +107,7 @@ Public Class CMCalibration9
                 grpboxEQ1.Visible = True
                 grpboxEQ2.Visible = False
                 grpboxEQ3.Visible = False
-                txtEq1Limit.Text = "99.99"
+                txtEq1Limit.Text = FormatNumber(99.99, 2)
                 txtEq1Limit.ReadOnly = True
             Case 1
                 txtEq1Limit.ReadOnly = False
@@ -164,17 +164,17 @@ Public Class CMCalibration9
         End If
 
 
-        ' All three sets are written even when fewer are visible; hidden boxes keep the values
-        ' loaded earlier. CUShort and CShort round to nearest, so 0.2534 * 10000 = 2533.99... is
+        ' Only the visible sets are written; hidden ones keep their stored values. CUShort and
+        ' CShort round to nearest, so 0.2534 * 10000 = 2533.99... is
         ' stored as 2534. The checked maxima (10000, 9999, 9999) fit both types.
-        MainMDI.norberel.Multiplier1ForCM2 = CUShort(Val(txtEq1multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier2ForCM2 = CUShort(Val(txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM2 = CUShort(Val(txtEq3Multiplier.Text) * 10000)
-        MainMDI.norberel.Constant1ForCM2 = CShort(Val(txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM2 = CShort(Val(txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM2 = CShort(Val(txtEq3Constant.Text) * 10000)
-        MainMDI.norberel.Limit1CM2 = CUShort(Val(txtEq1Limit.Text) * 100)
-        MainMDI.norberel.Limit2CM2 = CUShort(Val(txtEq2Limit.Text) * 100)
+        MainMDI.norberel.Multiplier1ForCM2 = CUShort(CDbl(txtEq1multiplier.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM2 = CUShort(CDbl(txtEq2Multiplier.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM2 = CUShort(CDbl(txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM2 = CShort(CDbl(txtEq1Constant.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM2 = CShort(CDbl(txtEq2Constant.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM2 = CShort(CDbl(txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Limit1CM2 = CUShort(CDbl(txtEq1Limit.Text) * 100)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM2 = CUShort(CDbl(txtEq2Limit.Text) * 100)
         MainMDI.norberel.NoOfEquationsCM2 = CByte(cmbNoOfEquations.SelectedIndex + 1)
         MsgBox("Calibration Equations Updated")
         Me.Close()
@@ -216,14 +216,14 @@ Public Class CMCalibration9
 
         End If
 
-        MainMDI.norberel.Multiplier1ForCM2 = CUShort(Val(txtEq1multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier2ForCM2 = CUShort(Val(txtEq2Multiplier.Text) * 10000)
-        MainMDI.norberel.Multiplier3ForCM2 = CUShort(Val(txtEq3Multiplier.Text) * 10000)
-        MainMDI.norberel.Constant1ForCM2 = CShort(Val(txtEq1Constant.Text) * 10000)
-        MainMDI.norberel.Constant2ForCM2 = CShort(Val(txtEq2Constant.Text) * 10000)
-        MainMDI.norberel.Constant3ForCM2 = CShort(Val(txtEq3Constant.Text) * 10000)
-        MainMDI.norberel.Limit1CM2 = CUShort(Val(txtEq1Limit.Text) * 100)
-        MainMDI.norberel.Limit2CM2 = CUShort(Val(txtEq2Limit.Text) * 100)
+        MainMDI.norberel.Multiplier1ForCM2 = CUShort(CDbl(txtEq1multiplier.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Multiplier2ForCM2 = CUShort(CDbl(txtEq2Multiplier.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Multiplier3ForCM2 = CUShort(CDbl(txtEq3Multiplier.Text) * 10000)
+        MainMDI.norberel.Constant1ForCM2 = CShort(CDbl(txtEq1Constant.Text) * 10000)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Constant2ForCM2 = CShort(CDbl(txtEq2Constant.Text) * 10000)
+        If grpboxEQ3.Visible Then MainMDI.norberel.Constant3ForCM2 = CShort(CDbl(txtEq3Constant.Text) * 10000)
+        MainMDI.norberel.Limit1CM2 = CUShort(CDbl(txtEq1Limit.Text) * 100)
+        If grpboxEQ2.Visible Then MainMDI.norberel.Limit2CM2 = CUShort(CDbl(txtEq2Limit.Text) * 100)
         MainMDI.norberel.NoOfEquationsCM2 = CByte(cmbNoOfEquations.SelectedIndex + 1)
         ' The next step depends on how many current meters the instrument has.
         If MainMDI.norberel.NoOfCM > 2 Then

@@ -14,6 +14,8 @@ Public Class CounterTime6
             ' keep whole numbers only.
             If txtCounterSetTime.Text.Contains(".") = True Then
                 MsgBox("Only Numeric Value Between 1 and 999 Acceptable, Decimal/Fractions Not Allowed", MsgBoxStyle.OkOnly)
+            ElseIf Val(txtCounterSetTime.Text) < 1 Or Val(txtCounterSetTime.Text) > 999 Then
+                MsgBox("Only Numeric Value Between 1 and 999 Acceptable", MsgBoxStyle.OkOnly)
             Else
                 ' Any index other than 0, including no selection, is saved as revolutions.
                 If cmbSelectCounterMode.SelectedIndex = 0 Then
@@ -119,6 +121,8 @@ Public Class CounterTime6
         Else
             If txtCounterSetTime.Text.Contains(".") = True Then
                 MsgBox("Only Numeric Value Between 1 and 999 Acceptable, Decimal/Fractions Not Allowed", MsgBoxStyle.OkOnly)
+            ElseIf Val(txtCounterSetTime.Text) < 1 Or Val(txtCounterSetTime.Text) > 999 Then
+                MsgBox("Only Numeric Value Between 1 and 999 Acceptable", MsgBoxStyle.OkOnly)
             Else
                 If cmbSelectCounterMode.SelectedIndex = 0 Then
                     MainMDI.norberel.CounterSetTime = Val(txtCounterSetTime.Text)

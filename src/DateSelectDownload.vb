@@ -38,6 +38,9 @@ Public Class DateSelectDownload
         fd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
         If (fd.ShowDialog() = DialogResult.OK) Then
             SaveXlsfilename = fd.FileName
+        Else
+            MainMDI.pbdownload.Visible = False
+            Exit Sub
         End If
         ws.ShowWaitScreen("Please wait while data is being downloaded")
         Call Sleep(1000)

@@ -161,11 +161,12 @@ Public Class MainMDI
         fd.DefaultExt = "xls"
         fd.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Personal)
 
-        ' If the dialog is cancelled, SaveXlsfilename keeps its earlier value and the download
-        ' still runs.
+        ' If the dialog is cancelled, nothing is downloaded.
         If (fd.ShowDialog() = DialogResult.OK) Then
             SaveXlsfilename = fd.FileName
-
+        Else
+            pbdownload.Visible = False
+            Exit Sub
         End If
         ws.ShowWaitScreen("Please wait while data is being downloaded")
 
@@ -186,7 +187,8 @@ Public Class MainMDI
         pbdownload.Visible = False
         Exit Sub
 errhandler:
-
+        ws.CloseWaitScreen()
+        pbdownload.Visible = False
         MsgBox("Error While Downloading Data")
 
     End Sub
@@ -207,7 +209,9 @@ errhandler:
 
         If (fd.ShowDialog() = DialogResult.OK) Then
             SaveXlsfilename = fd.FileName
-
+        Else
+            pbdownload.Visible = False
+            Exit Sub
         End If
         ws.ShowWaitScreen("Please wait while data is being downloaded")
 
@@ -229,6 +233,7 @@ errhandler:
         pbdownload.Visible = False
         Exit Sub
 errhandler:
+        ws.CloseWaitScreen()
         ws = Nothing
         pbdownload.Visible = False
         MsgBox("Error While Downloading Data")

@@ -112,7 +112,7 @@ Module Module1
         If IsNumeric(p1) = False Then
             MsgBox("Only Numeric Values Can be Entred in " + caller)
             CheckInputNumeric = False
-        ElseIf Val(p1) < p2 Or Val(p1) > p3 Then
+        ElseIf CDbl(p1) < p2 Or CDbl(p1) > p3 Then
             MsgBox("Only Value between  " + _
             FormatNumber(p2, 4) + "  And  " + FormatNumber(p3, 4) + _
             "  for  " & caller)
@@ -128,7 +128,7 @@ Module Module1
         If IsNumeric(p1) = False Then
             MsgBox("Only Numeric Values Can be Entred in " + caller)
             CheckInputNumericConstant = False
-        ElseIf Math.Abs(Val(p1)) < p2 Or Math.Abs(Val(p1)) > p3 Then
+        ElseIf Math.Abs(CDbl(p1)) < p2 Or Math.Abs(CDbl(p1)) > p3 Then
             MsgBox("Only Value between  +/- " + _
             FormatNumber(p2, 4) + "  And  " + FormatNumber(p3, 4) + _
             "  for  " & caller)

@@ -22,7 +22,7 @@ Public Class NORBERELParameters
     Public Multiplier1ForCM3 As UInt16, Constant1ForCM3 As Int16, Multiplier2ForCM3 As UInt16, Constant2ForCM3 As Int16
     Public Multiplier3ForCM3 As UInt16, Constant3ForCM3 As Int16, Limit1CM3, Limit2CM3 As UInt16
     Public Multiplier1ForCM4 As UInt16, Constant1ForCM4 As Int16, Multiplier2ForCM4 As UInt16, Constant2ForCM4 As Int16
-    Public Multiplier3ForCM4 As UInt16, Constant3ForCM4, Limit1CM4, Limit2CM4 As Int16
+    Public Multiplier3ForCM4 As UInt16, Constant3ForCM4 As Int16, Limit1CM4, Limit2CM4 As UInt16
     Public Multiplier1ForCM5 As UInt16, Constant1ForCM5 As Int16, Multiplier2ForCM5 As UInt16, Constant2ForCM5 As Int16
     Public Multiplier3ForCM5 As UInt16, Constant3ForCM5 As Int16, Limit1CM5, Limit2CM5 As UInt16
     Public SiteName1, SiteName2, SiteName3, SiteName4, SiteName5, SiteName6, SiteName7, SiteName8 As String
@@ -719,6 +719,7 @@ Loop1:
                 nop = (MemoryPointerCurrent >> 8) + 1
             Else
                 nop = 0
+                bw.Close()
                 Return False
             End If
             MainMDI.pbdownload.Minimum = 0
@@ -733,6 +734,8 @@ Loop1:
                     MainMDI.pbdownload.Value += 1
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
+                Else
+                    GoTo L0
                 End If
             Next pn
             bw.Close()
@@ -747,6 +750,7 @@ Loop1:
                 nop = (MemoryPointerCurrent >> 8) - (MemoryPointerLastDownload >> 8) + 1
             Else
                 nop = 0
+                bw.Close()
                 Return False
             End If
             MainMDI.pbdownload.Minimum = 0
@@ -763,6 +767,8 @@ Loop1:
                     MainMDI.pbdownload.Value += 1
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
+                Else
+                    GoTo L0
                 End If
             Next pn
             bw.Close()
@@ -770,12 +776,13 @@ Loop1:
         End If
         If downloadtype = 3 Then
             ' Asks the device for the byte pointers matching StartDate and EndDate.
-            If Not GetDataRange(sm, em) Then Return False
+            If Not GetDataRange(sm, em) Then bw.Close() : Return False
 
             If (em - sm) > 0 Then
                 nop = (em >> 8) - (sm >> 8) + 1
             Else
                 nop = 0
+                bw.Close()
                 Return False
             End If
             MainMDI.pbdownload.Minimum = 0
@@ -789,12 +796,16 @@ Loop1:
                     MainMDI.pbdownload.Value += 1
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
+                Else
+                    GoTo L0
                 End If
             Next pn
             bw.Close()
         End If
+        bw.Close()
         Return True
 L0:
+        If bw IsNot Nothing Then bw.Close()
         MsgBox("Error While Downloading Data!")
     End Function
 

@@ -9,11 +9,18 @@ Public Class DownloadTests
         End Using
     End Function
 
+    ''' <summary>
+    ''' A new file name, for the save dialog to be accepted with.
+    ''' </summary>
     Private Shared Function NewXls() As String
-        Dim xls As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xls")
-        DORVETOR.Module1.SaveXlsfilename = xls
-        Return xls
+        SaveAs = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xls")
+        Return SaveAs
     End Function
+
+    Private Shared Sub AssertClosed(ByVal file As String)
+        Using stream As New FileStream(file, FileMode.Open, FileAccess.Read, FileShare.None)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub AllDataWritesOneSheetPerMeterAndModeAndSavesThePointer()
@@ -75,14 +82,45 @@ Public Class DownloadTests
                   Forms.MainMDI.Show()
                   Assert.True(Forms.MainMDI.norberel.Connect())
                   Assert.True(Forms.MainMDI.norberel.GetParameters())
+                  DORVETOR.Module1.SaveBinfilename = Path.GetTempFileName()
                   Assert.False(Forms.MainMDI.norberel.DownloadData(DORVETOR.Module1.DOWNLOAD_LAST))
+                  AssertClosed(DORVETOR.Module1.SaveBinfilename)
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CancelAtTheFileDialogDownloadsNothing()
+        RunUi(Sub()
+                  Dim image As String = Connected(NewBlock(), Rec("V"c, 14, 10, 1, 125))
+                  Dim earlier As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".xls")
+                  DORVETOR.Module1.SaveXlsfilename = earlier
+                  Forms.MainMDI.AllDataToolStripMenuItem.PerformClick()
+                  Forms.MainMDI.SinceLastToolStripMenuItem.PerformClick()
+                  Assert.Equal({"Save As", "Save As"}, Messages)
+                  Assert.False(File.Exists(earlier))
+                  Assert.False(Forms.MainMDI.pbdownload.Visible)
+                  Assert.Equal(0, File.ReadAllBytes(image)(28))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LoggerLostDuringADownloadIsAnError()
+        RunUi(Sub()
+                  Dim image As String = Connected(NewBlock(), Rec("V"c, 14, 10, 1, 125))
+                  File.Delete(image)
+                  DORVETOR.Module1.SaveBinfilename = Path.GetTempFileName()
+                  Assert.False(Forms.MainMDI.norberel.DownloadData(DORVETOR.Module1.DOWNLOAD_ALL))
+                  Assert.Contains("Error While Downloading Data!", Messages)
+                  AssertClosed(DORVETOR.Module1.SaveBinfilename)
               End Sub)
     End Sub
 
     <Fact>
     Public Sub DateSelectiveDownloadsOnlyTheChosenDates()
         RunUi(Sub()
-                  Connected(NewBlock(), Rec("V"c, 13, 10, 1, 1), Rec("V"c, 14, 10, 1, 2), Rec("V"c, 14, 12, 1, 3), Rec("V"c, 15, 10, 1, 4))
+                  ' The chosen day's records sit on both sides of the packet boundary at 256.
+                  Dim memory(223) As Byte
+                  Connected(NewBlock(), memory, Rec("V"c, 13, 10, 1, 1), Rec("V"c, 14, 10, 1, 2), Rec("V"c, 14, 12, 1, 3), Rec("V"c, 15, 10, 1, 4))
                   Dim xls As String = NewXls()
                   Forms.MainMDI.TimeSelectiveToolStripMenuItem.PerformClick()
                   Forms.DateSelectDownload.dtpFrom.Value = New Date(2026, 12, 14)

@@ -9,6 +9,10 @@ Imports System.Threading
 ''' </summary>
 Friend Module Harness
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>
+    ''' The file name that a save dialog is given and accepted with; Nothing cancels it.
+    ''' </summary>
+    Public SaveAs As String
 
     Public Function Forms() As DORVETOR.My.MyProject.MyForms
         Return DORVETOR.My.MyProject.Forms
@@ -34,6 +38,7 @@ Friend Module Harness
                     DORVETOR.Module1.CloseAndSaveHandleStatus()
                     DORVETOR.Module1.WizardFlag = False
                     Environment.SetEnvironmentVariable("NORBEREL_DEVICE", Nothing)
+                    SaveAs = Nothing
                 End Try
             End Sub)
         worker.SetApartmentState(ApartmentState.STA)
@@ -47,7 +52,14 @@ Friend Module Harness
             If f.Modal Then
                 Dim text As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                 Messages.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
-                f.Close()
+                Dim save As Button = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = "Save")
+                If SaveAs IsNot Nothing AndAlso save IsNot Nothing Then
+                    ' Mono's save dialog: the file name box is the upper of its two plain combo boxes.
+                    f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox)).OrderBy(Function(c) c.Top).First().Text = SaveAs
+                    save.PerformClick()
+                Else
+                    f.Close()
+                End If
             End If
         Next
     End Sub

@@ -109,15 +109,15 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub CounterTimeStoresTimeOrRevolutionsAndRefusesFractions()
+    Public Sub CounterTimeStoresTimeOrRevolutionsAndRefusesWhatIsOutOfRule()
         RunUi(Sub()
                   Connected(NewBlock())
                   Forms.MainMDI.SetCounterModeTimeToolStripMenuItem.PerformClick()
-                  For Each bad As String In {"x", "2.5"}
+                  For Each bad As String In {"x", "2.5", "0", "1000"}
                       Forms.CounterTime6.txtCounterSetTime.Text = bad
                       Forms.CounterTime6.btnOK.PerformClick()
                   Next
-                  Assert.Equal(2, Messages.Count)
+                  Assert.Equal(4, Messages.Count)
                   Assert.Equal(0, CInt(Norberel.CounterSetTime))
                   Forms.CounterTime6.cmbSelectCounterMode.SelectedIndex = 1
                   Forms.CounterTime6.txtCounterSetTime.Text = "75"
@@ -184,6 +184,37 @@ Public Class ScreenTests
                   Assert.Equal(-2500, Stored("Constant1ForCM" & meter))
                   Assert.Equal(1250, Stored("Limit1CM" & meter))
                   Assert.Equal(7500, Stored("Multiplier2ForCM" & meter))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationReadsNumbersAsTheyAreShownInACommaDecimalCulture()
+        RunUi(Sub()
+                  Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                  Connected(NewBlock())
+                  Dim screen As Form = Calibration(4)
+                  Assert.Equal("0,5000", Control(Of TextBox)(screen, "txtEq1multiplier").Text)
+                  Control(Of TextBox)(screen, "txtEq1Constant").Text = "-0,25"
+                  Control(Of Button)(screen, "btnOK").PerformClick()
+                  ExpectMessage("Calibration Equations Updated")
+                  Assert.Equal(5000, Stored("Multiplier1ForCM4"))
+                  Assert.Equal(-2500, Stored("Constant1ForCM4"))
+                  Assert.Equal(9999, Stored("Limit1CM4"))
+              End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CalibrationStoresOnlyTheEquationsShown()
+        RunUi(Sub()
+                  Connected(NewBlock())
+                  Dim screen As Form = Calibration(3)
+                  Control(Of ComboBox)(screen, "cmbNoOfEquations").SelectedIndex = 2
+                  Control(Of TextBox)(screen, "txtEq3Multiplier").Text = "9"
+                  Control(Of ComboBox)(screen, "cmbNoOfEquations").SelectedIndex = 1
+                  Control(Of Button)(screen, "btnOK").PerformClick()
+                  ExpectMessage("Calibration Equations Updated")
+                  Assert.Equal(2, Stored("NoOfEquationsCM3"))
+                  Assert.Equal(5000, Stored("Multiplier3ForCM3"))
               End Sub)
     End Sub
 

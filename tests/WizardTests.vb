@@ -58,6 +58,9 @@ Public Class WizardTests
                   Forms.NoOfCM5.cmbNoOfCM.SelectedIndex = 0
                   Press(Forms.NoOfCM5.btnWiznext)
                   Forms.CounterTime6.cmbSelectCounterMode.SelectedIndex = 1
+                  Forms.CounterTime6.txtCounterSetTime.Text = "0"
+                  Press(Forms.CounterTime6.btnWiznext)
+                  ExpectMessage("Only Numeric Value Between 1 and 999 Acceptable")
                   Forms.CounterTime6.txtCounterSetTime.Text = "500"
                   Press(Forms.CounterTime6.btnWiznext)
                   FinishFromSite()
