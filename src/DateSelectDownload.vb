@@ -45,7 +45,7 @@ Public Class DateSelectDownload
         ws.ShowWaitScreen("Please wait while data is being downloaded")
         Call Sleep(1000)
 
-        If MainMDI.norberel.DownloadData(DOWNLOAD_DATESELECIVE) Then
+        If MainMDI.norberel.DownloadData(DOWNLOAD_DATESELECTIVE) Then
             Call MainMDI.norberel.CreateExcel(SaveXlsfilename)
             ws.CloseWaitScreen()
             MsgBox("Data Download Complete!")

@@ -172,8 +172,8 @@ Public Class MainMDI
 
         Call Sleep(1000)
 
-        ' Argument 1 asks for all logged data. A False result is reported as empty device memory.
-        status = norberel.DownloadData(1)
+        ' A False result is reported as empty device memory.
+        status = norberel.DownloadData(DOWNLOAD_ALL)
         If status Then
             Call norberel.CreateExcel(SaveXlsfilename)
             ws.CloseWaitScreen()
@@ -217,9 +217,9 @@ errhandler:
 
         Call Sleep(1000)
 
-        ' Argument 2 asks only for data since the last download. False means nothing new, so the
+        ' Only data since the last download is asked for. False means nothing new, so the
         ' user is pointed to All data.
-        status = norberel.DownloadData(2)
+        status = norberel.DownloadData(DOWNLOAD_LAST)
         If status Then
             Call norberel.CreateExcel(SaveXlsfilename)
             ws.CloseWaitScreen()

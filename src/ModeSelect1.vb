@@ -41,7 +41,7 @@ Public Class ModeSelect1
         Me.Left = c
         Me.Top = p
 
-        If MainMDI.norberel.SelectedMode = 255 Then
+        If MainMDI.norberel.SelectedMode = Counter Then
             opCounter.Checked = True
         Else
             opVelocity.Checked = True
@@ -50,12 +50,12 @@ Public Class ModeSelect1
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         If opCounter.Checked = True Then
-            MainMDI.norberel.SelectedMode = 255
+            MainMDI.norberel.SelectedMode = Counter
         Else
-            MainMDI.norberel.SelectedMode = 0
+            MainMDI.norberel.SelectedMode = Velocity
         End If
 
-        If MainMDI.norberel.SelectedMode = 255 Then
+        If MainMDI.norberel.SelectedMode = Counter Then
             MsgBox("Counter Mode Selected")
         Else
             MsgBox("Velocity Mode Selected")
@@ -69,9 +69,9 @@ Public Class ModeSelect1
 
     Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click
         If opCounter.Checked = True Then
-            MainMDI.norberel.SelectedMode = 255
+            MainMDI.norberel.SelectedMode = Counter
         Else
-            MainMDI.norberel.SelectedMode = 0
+            MainMDI.norberel.SelectedMode = Velocity
         End If
         Me.Close()
         NoOfCM5.Show()

@@ -10,7 +10,7 @@ Module Module1
     Public SaveBinfilename As String
     Public SaveXlsfilename As String
 
-    ' PObox update frequency key alternate 
+    ' Working modes, as SelectedMode holds them
     Public Const Counter As Byte = &HFF
     Public Const Velocity As Byte = &H0
 
@@ -57,7 +57,7 @@ Module Module1
     Public Const BitViewDelRecords As Byte = &H20
     Public Const DOWNLOAD_ALL As Byte = 1
     Public Const DOWNLOAD_LAST As Byte = 2
-    Public Const DOWNLOAD_DATESELECIVE As Byte = 3
+    Public Const DOWNLOAD_DATESELECTIVE As Byte = 3
     Public StartDate As String
     Public EndDate As String
 

@@ -159,39 +159,39 @@ L0:
         For i = 0 To 4
             maskflags(i) = 0
         Next
-        maskflags(0) = maskflags(0) Or 32 Or 16 Or 8 Or 4 Or 2
-        If MainMDI.norberel.NoOfCM > 1 Then maskflags(0) = maskflags(0) Or 128       'set first bit 1 , second cm
-        If MainMDI.norberel.SelectedMode = 0 Then 'timeset 
-            maskflags(0) = maskflags(0) Or 64 Or 1
-            maskflags(1) = maskflags(1) Or 128                             'cm1 time
-            If MainMDI.norberel.NoOfEquationsCM1 > 1 Then maskflags(1) = maskflags(1) Or 64       'cm 1 time   h2 m1
-            If MainMDI.norberel.NoOfEquationsCM1 > 2 Then maskflags(1) = maskflags(1) Or 32      'h3 m2
+        maskflags(0) = maskflags(0) Or BitDate Or BitTime Or BitSiteRef Or BitRes1 Or BitRes2
+        If MainMDI.norberel.NoOfCM > 1 Then maskflags(0) = maskflags(0) Or BitMultipleCM       'set first bit 1 , second cm
+        If MainMDI.norberel.SelectedMode = Velocity Then 'timeset 
+            maskflags(0) = maskflags(0) Or BitCmMODE Or BitNoOfcm1
+            maskflags(1) = maskflags(1) Or BitEq1cm1                             'cm1 time
+            If MainMDI.norberel.NoOfEquationsCM1 > 1 Then maskflags(1) = maskflags(1) Or BitEq2cm1       'cm 1 time   h2 m1
+            If MainMDI.norberel.NoOfEquationsCM1 > 2 Then maskflags(1) = maskflags(1) Or BitEq3cm1      'h3 m2
             If MainMDI.norberel.NoOfCM >= 2 Then
-                maskflags(1) = maskflags(1) Or 16 Or 8      'cm2 time h1 m2
-                If MainMDI.norberel.NoOfEquationsCM2 > 1 Then maskflags(1) = maskflags(1) Or 4   'h2 m2
-                If MainMDI.norberel.NoOfEquationsCM2 > 2 Then maskflags(1) = maskflags(1) Or 2   'h3 m3
+                maskflags(1) = maskflags(1) Or BitNoOfcm2 Or BitEq1cm2      'cm2 time h1 m2
+                If MainMDI.norberel.NoOfEquationsCM2 > 1 Then maskflags(1) = maskflags(1) Or BitEq2cm2   'h2 m2
+                If MainMDI.norberel.NoOfEquationsCM2 > 2 Then maskflags(1) = maskflags(1) Or BitEq3cm2   'h3 m3
             End If
             If MainMDI.norberel.NoOfCM >= 3 Then
-                maskflags(1) = maskflags(1) Or 1
-                maskflags(2) = maskflags(2) Or 128                              'cm3 time h1 m3
-                If MainMDI.norberel.NoOfEquationsCM3 > 1 Then maskflags(2) = maskflags(2) Or 64       'cm3 time h2 m3
-                If MainMDI.norberel.NoOfEquationsCM3 > 2 Then maskflags(2) = maskflags(2) Or 32       'h3 m4
+                maskflags(1) = maskflags(1) Or BitNoOfcm3
+                maskflags(2) = maskflags(2) Or BitEq1cm3                              'cm3 time h1 m3
+                If MainMDI.norberel.NoOfEquationsCM3 > 1 Then maskflags(2) = maskflags(2) Or BitEq2cm3       'cm3 time h2 m3
+                If MainMDI.norberel.NoOfEquationsCM3 > 2 Then maskflags(2) = maskflags(2) Or BitEq3cm3       'h3 m4
             End If
             If MainMDI.norberel.NoOfCM >= 4 Then
-                maskflags(2) = maskflags(2) Or 16 Or 8      'cm4  h1 m4
-                If MainMDI.norberel.NoOfEquationsCM4 > 1 Then maskflags(2) = maskflags(2) Or 4       'h2 m4
-                If MainMDI.norberel.NoOfEquationsCM4 > 2 Then maskflags(2) = maskflags(2) Or 2   'h3 m5
+                maskflags(2) = maskflags(2) Or BitNoOfcm4 Or BitEq1cm4      'cm4  h1 m4
+                If MainMDI.norberel.NoOfEquationsCM4 > 1 Then maskflags(2) = maskflags(2) Or BitEq2cm4       'h2 m4
+                If MainMDI.norberel.NoOfEquationsCM4 > 2 Then maskflags(2) = maskflags(2) Or BitEq3cm4   'h3 m5
             End If
             If MainMDI.norberel.NoOfCM = 5 Then
-                maskflags(2) = maskflags(2) Or 1
-                maskflags(3) = maskflags(3) Or 128                            'cm5 time  h1 m5
-                If MainMDI.norberel.NoOfEquationsCM5 > 1 Then maskflags(3) = maskflags(3) Or 64      'cm5 time h2 m5
-                If MainMDI.norberel.NoOfEquationsCM5 > 2 Then maskflags(3) = maskflags(3) Or 32      'h3 m6
+                maskflags(2) = maskflags(2) Or BitNoOfcm5
+                maskflags(3) = maskflags(3) Or BitEq1cm5                            'cm5 time  h1 m5
+                If MainMDI.norberel.NoOfEquationsCM5 > 1 Then maskflags(3) = maskflags(3) Or BitEq2cm5      'cm5 time h2 m5
+                If MainMDI.norberel.NoOfEquationsCM5 > 2 Then maskflags(3) = maskflags(3) Or BitEq3cm5      'h3 m6
             End If
 
         End If
-        maskflags(3) = maskflags(3) Or 16 Or 8 Or 4 Or 2 Or 1
-        maskflags(4) = maskflags(4) Or 128 Or 64 Or 32
+        maskflags(3) = maskflags(3) Or BitBLintensity Or BitBLtime Or BitLCDcontrast Or BitKeytone Or BitCMtone
+        maskflags(4) = maskflags(4) Or BitTestmem Or BitClearmem Or BitViewDelRecords
         Return True
     End Function
 
@@ -711,7 +711,7 @@ Loop1:
         Dim pn2 As UInt16
         On Error GoTo L0
         Dim bw As New BinaryWriter(File.Open(SaveBinfilename, FileMode.Create))
-        If downloadtype = 1 Then
+        If downloadtype = DOWNLOAD_ALL Then
 
             If MemoryPointerCurrent > 0 Then
                 ' Pointers are byte addresses and one packet is 256 bytes. Example: pointer 600
@@ -743,7 +743,7 @@ Loop1:
             ' after a date-range transfer.
             If SaveMemoryPointer() Then Return True
         End If
-        If downloadtype = 2 Then
+        If downloadtype = DOWNLOAD_LAST Then
             'start is last download pointer , end is present pointer
             'calculate number of packets
             If (MemoryPointerCurrent - MemoryPointerLastDownload) > 0 Then
@@ -774,7 +774,7 @@ Loop1:
             bw.Close()
             If SaveMemoryPointer() Then Return True
         End If
-        If downloadtype = 3 Then
+        If downloadtype = DOWNLOAD_DATESELECTIVE Then
             ' Asks the device for the byte pointers matching StartDate and EndDate.
             If Not GetDataRange(sm, em) Then bw.Close() : Return False
 

@@ -79,7 +79,7 @@ Public Class NoOfCM5
     Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click
         MainMDI.norberel.NoOfCM = Val(cmbNoOfCM.Text)
         Me.Close()
-        If MainMDI.norberel.SelectedMode = 0 Then
+        If MainMDI.norberel.SelectedMode = Velocity Then
             CMCalibration8.Show()
         Else
             CounterTime6.Show()

@@ -99,8 +99,8 @@ Public Class SiteSelect2
     End Sub
     Private Sub btnWizBack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWizBack.Click
 
-        ' Back returns to AvTime4 when SelectedMode is 0, otherwise to CounterTime6.
-        If MainMDI.norberel.SelectedMode = 0 Then
+        ' Back returns to AvTime4 in velocity mode, otherwise to CounterTime6.
+        If MainMDI.norberel.SelectedMode = Velocity Then
             AvTime4.Show()
             Me.Close()
         Else
