@@ -97,24 +97,24 @@ Module Module1
     ''' True if any character codes below 32 or above 127; 127 itself passes, and an empty string
     ''' returns False.
     ''' </summary>
-    Public Function checknonprintable(ByVal p1 As String) As Boolean
+    Public Function checknonprintable(ByVal text As String) As Boolean
         Dim lCount As Integer
-        For lCount = 1 To Len(p1)
-            If Asc(Mid(p1, lCount, 1)) > 127 Or Asc(Mid(p1, lCount, 1)) < 32 Then
+        For lCount = 1 To Len(text)
+            If Asc(Mid(text, lCount, 1)) > 127 Or Asc(Mid(text, lCount, 1)) < 32 Then
                 Return True
             End If
         Next
         Return False
     End Function
 
-    Public Function CheckInputNumeric(ByVal p1 As String, ByVal p2 As Double, _
-    ByVal p3 As Double, ByVal caller As String) As Boolean
-        If IsNumeric(p1) = False Then
+    Public Function CheckInputNumeric(ByVal value As String, ByVal minimum As Double, _
+    ByVal maximum As Double, ByVal caller As String) As Boolean
+        If IsNumeric(value) = False Then
             MsgBox("Only Numeric Values Can be Entred in " + caller)
             CheckInputNumeric = False
-        ElseIf CDbl(p1) < p2 Or CDbl(p1) > p3 Then
+        ElseIf CDbl(value) < minimum Or CDbl(value) > maximum Then
             MsgBox("Only Value between  " + _
-            FormatNumber(p2, 4) + "  And  " + FormatNumber(p3, 4) + _
+            FormatNumber(minimum, 4) + "  And  " + FormatNumber(maximum, 4) + _
             "  for  " & caller)
             CheckInputNumeric = False
         Else
@@ -122,15 +122,15 @@ Module Module1
         End If
     End Function
 
-    Public Function CheckInputNumericConstant(ByVal p1 As String, ByVal p2 As Double, _
-    ByVal p3 As Double, ByVal caller As String) As Boolean
+    Public Function CheckInputNumericConstant(ByVal value As String, ByVal minimum As Double, _
+    ByVal maximum As Double, ByVal caller As String) As Boolean
 
-        If IsNumeric(p1) = False Then
+        If IsNumeric(value) = False Then
             MsgBox("Only Numeric Values Can be Entred in " + caller)
             CheckInputNumericConstant = False
-        ElseIf Math.Abs(CDbl(p1)) < p2 Or Math.Abs(CDbl(p1)) > p3 Then
+        ElseIf Math.Abs(CDbl(value)) < minimum Or Math.Abs(CDbl(value)) > maximum Then
             MsgBox("Only Value between  +/- " + _
-            FormatNumber(p2, 4) + "  And  " + FormatNumber(p3, 4) + _
+            FormatNumber(minimum, 4) + "  And  " + FormatNumber(maximum, 4) + _
             "  for  " & caller)
             CheckInputNumericConstant = False
         Else

@@ -46,29 +46,29 @@ Public Class NORBERELParameters
     ''' <summary>
     ''' The next free row on each meter's sheet, reset to 2 by CreateExcel.
     ''' </summary>
-    Private yv(5), yc(5), sheetcounter As Integer
+    Private nextVelocityRow(5), nextCounterRow(5), sheetRow As Integer
 
     ''' <summary>
     ''' Returns the sheet name for a record. As a side effect it puts that sheet's next free row in
-    ''' sheetcounter and advances it. type True means velocity.
+    ''' sheetRow and advances it. type True means velocity.
     ''' </summary>
     Private Function GetSheetName(ByVal type As Boolean, ByVal no As Byte) As String
         If type = True Then
             GetSheetName = "CM" & no & "Velocity"
-            sheetcounter = yv(no)
-            yv(no) += 1
+            sheetRow = nextVelocityRow(no)
+            nextVelocityRow(no) += 1
             Exit Function
         End If
         GetSheetName = "CM" & no & "Counter"
-        sheetcounter = yc(no)
-        yc(no) += 1
+        sheetRow = nextCounterRow(no)
+        nextCounterRow(no) += 1
     End Function
 
     Public Function CreateExcel(ByVal filename As String) As Boolean
         Dim book As New C1.C1Excel.C1XLBook
         Dim nVelocitySheet, nCounterSheet As Integer
-        Dim x1 As C1.C1Excel.XLSheet
-        On Error GoTo L0
+        Dim sheet As C1.C1Excel.XLSheet
+        On Error GoTo errhandler
         nVelocitySheet = 0
         nCounterSheet = 0
         ' Must run first: it loads DataRecords and sets the flags that decide which sheets exist.
@@ -80,64 +80,64 @@ Public Class NORBERELParameters
             If SheetFlagsVelocity(i) = True Then
                 nVelocitySheet += 1
                 book.Sheets.Add("CM" & i & "Velocity")
-                x1 = book.Sheets("CM" & i & "Velocity")
-                x1(0, 0).Value = "Date & Time"
-                x1(0, 1).Value = "C.M. No."
-                x1(0, 2).Value = "Velocity"
-                x1(0, 3).Value = "Battery Voltage"
-                x1(0, 4).Value = "Site Name"
-                x1(1, 0).Value = "DD/MM/YY - HH:MM:SS"
-                x1(1, 1).Value = " "
-                x1(1, 2).Value = "mtrs/sec"
-                x1(1, 3).Value = "Volts"
-                x1(1, 4).Value = " "
+                sheet = book.Sheets("CM" & i & "Velocity")
+                sheet(0, 0).Value = "Date & Time"
+                sheet(0, 1).Value = "C.M. No."
+                sheet(0, 2).Value = "Velocity"
+                sheet(0, 3).Value = "Battery Voltage"
+                sheet(0, 4).Value = "Site Name"
+                sheet(1, 0).Value = "DD/MM/YY - HH:MM:SS"
+                sheet(1, 1).Value = " "
+                sheet(1, 2).Value = "mtrs/sec"
+                sheet(1, 3).Value = "Volts"
+                sheet(1, 4).Value = " "
             End If
             If SheetFlagsCounter(i) = True Then
                 nCounterSheet += 1
                 book.Sheets.Add("CM" & i & "Counter")
-                x1 = book.Sheets("CM" & i & "Counter")
-                x1(0, 0).Value = "Date & Time"
-                x1(0, 1).Value = "C.M. No."
-                x1(0, 2).Value = "Mode"
-                x1(0, 3).Value = "Rev."
-                x1(0, 4).Value = "Time"
-                x1(0, 5).Value = "Battery Voltage"
-                x1(0, 6).Value = "Site Name"
-                x1(1, 0).Value = "DD/MM/YY - HH:MM:SS"
-                x1(1, 1).Value = " "
-                x1(1, 2).Value = " "
-                x1(1, 3).Value = " "
-                x1(1, 4).Value = "secs"
-                x1(1, 5).Value = "Volts"
-                x1(1, 6).Value = " "
+                sheet = book.Sheets("CM" & i & "Counter")
+                sheet(0, 0).Value = "Date & Time"
+                sheet(0, 1).Value = "C.M. No."
+                sheet(0, 2).Value = "Mode"
+                sheet(0, 3).Value = "Rev."
+                sheet(0, 4).Value = "Time"
+                sheet(0, 5).Value = "Battery Voltage"
+                sheet(0, 6).Value = "Site Name"
+                sheet(1, 0).Value = "DD/MM/YY - HH:MM:SS"
+                sheet(1, 1).Value = " "
+                sheet(1, 2).Value = " "
+                sheet(1, 3).Value = " "
+                sheet(1, 4).Value = "secs"
+                sheet(1, 5).Value = "Volts"
+                sheet(1, 6).Value = " "
             End If
         Next
         ' Rows 0 and 1 hold the headers, so data starts at row 2 on every sheet. The counters must
         ' be reset before the fill loop.
         For x = 0 To 5
-            yv(x) = 2
-            yc(x) = 2
+            nextVelocityRow(x) = 2
+            nextCounterRow(x) = 2
         Next
         For i As Integer = 0 To DataRecords.Count - 1
-            x1 = book.Sheets(GetSheetName(DataRecords(i).RecordType, DataRecords(i).RecordSelectedCM))
+            sheet = book.Sheets(GetSheetName(DataRecords(i).RecordType, DataRecords(i).RecordSelectedCM))
             If DataRecords(i).RecordType = True Then
-                x1(sheetcounter, 0).Value = DataRecords(i).RecordTime
-                x1(sheetcounter, 1).Value = DataRecords(i).RecordSelectedCM
-                x1(sheetcounter, 2).Value = DataRecords(i).RecordVelRev
-                x1(sheetcounter, 3).Value = DataRecords(i).RecordBatery
-                x1(sheetcounter, 4).Value = Trim(DataRecords(i).RecordSite)
+                sheet(sheetRow, 0).Value = DataRecords(i).RecordTime
+                sheet(sheetRow, 1).Value = DataRecords(i).RecordSelectedCM
+                sheet(sheetRow, 2).Value = DataRecords(i).RecordVelRev
+                sheet(sheetRow, 3).Value = DataRecords(i).RecordBatery
+                sheet(sheetRow, 4).Value = Trim(DataRecords(i).RecordSite)
             Else
-                x1(sheetcounter, 0).Value = DataRecords(i).RecordTime
-                x1(sheetcounter, 1).Value = DataRecords(i).RecordSelectedCM
+                sheet(sheetRow, 0).Value = DataRecords(i).RecordTime
+                sheet(sheetRow, 1).Value = DataRecords(i).RecordSelectedCM
                 If DataRecords(i).RecordTimeRev = True Then
-                    x1(sheetcounter, 2).Value = "Set-Rev."
+                    sheet(sheetRow, 2).Value = "Set-Rev."
                 Else
-                    x1(sheetcounter, 2).Value = "Set-Time"
+                    sheet(sheetRow, 2).Value = "Set-Time"
                 End If
-                x1(sheetcounter, 3).Value = DataRecords(i).RecordVelRev
-                x1(sheetcounter, 4).Value = DataRecords(i).RecordAVTime
-                x1(sheetcounter, 5).Value = DataRecords(i).RecordBatery
-                x1(sheetcounter, 6).Value = Trim(DataRecords(i).RecordSite)
+                sheet(sheetRow, 3).Value = DataRecords(i).RecordVelRev
+                sheet(sheetRow, 4).Value = DataRecords(i).RecordAVTime
+                sheet(sheetRow, 5).Value = DataRecords(i).RecordBatery
+                sheet(sheetRow, 6).Value = Trim(DataRecords(i).RecordSite)
 
             End If
         Next
@@ -145,7 +145,7 @@ Public Class NORBERELParameters
         If DataRecords.Count > 0 Then book.Save(SaveXlsfilename)
         Return True
 ' Any error lands here. The message is shown and the function returns False.
-L0:
+errhandler:
         MsgBox("Error While Creating Excel!")
     End Function
 
@@ -199,13 +199,13 @@ L0:
     ''' Packs each pair of decimal digits into one byte, tens in the high nibble. Example: "123456"
     ''' gives &amp;H12, &amp;H34, &amp;H56. With an odd length the last digit is packed alone.
     ''' </summary>
-    Public Function CreatePackedBCD(ByVal p1 As String) As String
+    Public Function CreatePackedBCD(ByVal digits As String) As String
         'create 2 digit packed bcd
         CreatePackedBCD = ""
         Dim tens, ones As Byte
         Dim bcddata As Byte
-        For i = 1 To Len(p1) Step 2
-            tens = Val(Mid(p1, i, 2))
+        For i = 1 To Len(digits) Step 2
+            tens = Val(Mid(digits, i, 2))
             ones = tens Mod 10
             tens = tens \ 10
             bcddata = ((tens << 4) + ones)
@@ -248,7 +248,7 @@ L0:
         Dim packetstr As String
         Dim downloadstring As String
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         For i As Integer = 0 To 4
             If datacopied = True Then Exit For
             bytearr = BitConverter.GetBytes(packetno)
@@ -263,7 +263,7 @@ L0:
             End If
         Next i
         Return False
-L0:
+errhandler:
         MsgBox("Error While Downloading Data")
     End Function
 
@@ -271,24 +271,24 @@ L0:
     ''' The reply is 13 bytes: "*DLD", two 3-byte big-endian pointers at indexes 4 and 7, then the
     ''' checksum and CR.
     ''' </summary>
-    Private Function GetDataRange(ByRef returnval1 As UInt32, ByRef returnval2 As UInt32) As Boolean
+    Private Function GetDataRange(ByRef startPointer As UInt32, ByRef endPointer As UInt32) As Boolean
         Dim cmdlen As UInt16
         Dim datastr, dataread As String
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         For i As Integer = 0 To 4
             If datacopied = True Then Exit For
             datastr = CalculateChecksumandReturnString("DLD" & StartDate & EndDate, cmdlen)
             dataread = WriteCommandToUSB(datastr, (5 + 8))
             datacopied = SendStringToBufferAndVerifyChecksum(dataread, UartInBuffer)
             If datacopied = True And dataread.Contains("DLD") Then
-                returnval1 = BytesToUinteger24bit(UartInBuffer, 4)
-                returnval2 = BytesToUinteger24bit(UartInBuffer, 7)
+                startPointer = BytesToUinteger24bit(UartInBuffer, 4)
+                endPointer = BytesToUinteger24bit(UartInBuffer, 7)
                 Return True
             End If
         Next i
         Return False
-L0:
+errhandler:
         MsgBox("Error While Reading Data Range")
     End Function
 
@@ -299,7 +299,7 @@ L0:
         Dim cmdlen As UInt16
         Dim datastr, dataread As String
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         For i As Integer = 0 To 4
             If datacopied = True Then Exit For
             datastr = CalculateChecksumandReturnString("SPT", cmdlen)
@@ -310,7 +310,7 @@ L0:
             End If
         Next i
         Return False
-L0:
+errhandler:
         MsgBox("Error While Saving Memory Pointer!")
     End Function
 
@@ -322,7 +322,7 @@ L0:
         Dim cmdlen As UInt16
         Dim datastr, dataread, parsereaddata As String
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         For i As Integer = 0 To 4
             If datacopied = True Then Exit For
             datastr = CalculateChecksumandReturnString("GDT", cmdlen)
@@ -335,7 +335,7 @@ L0:
             End If
         Next i
         Return "ERROR"
-L0:
+errhandler:
         MsgBox("Error While Reading Date & Time")
     End Function
 
@@ -343,7 +343,7 @@ L0:
         Dim cmdlen As UInt16
         Dim datastr, dataread, parsereaddata As String
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         datacopied = False
         ' The PC's local time is taken once, so every retry sends the same value. Its
         ' day-month-year order matches what DecodePackedBCD reads back.
@@ -358,7 +358,7 @@ L0:
             End If
         Next i
         Return False
-L0:
+errhandler:
         MsgBox("Error While Updating Date & Time")
     End Function
 
@@ -370,7 +370,7 @@ L0:
         Dim datastr, dataread As String
         Dim cmdlen As UInt16
         Dim datacopied As Boolean
-        On Error GoTo L0
+        On Error GoTo errhandler
         datacopied = False
         For i As Integer = 0 To 2
             If datacopied = True Then Exit For
@@ -454,7 +454,7 @@ L0:
             End If
         Next i
         Return datacopied
-L0:
+errhandler:
         MsgBox("Error!!! , While Reading Parameters...")
     End Function
 
@@ -468,13 +468,11 @@ L0:
         Dim packetstr As String
         Dim cmdlen As UInt16
         Dim packetdata As String
-        Dim puttime As UInt16
-        Dim datawt As Boolean
+        Dim tries As UInt16
         Dim sitechararray(32) As Char
         Dim partialdata(256) As Byte
 
-        puttime = 0
-        datawt = False
+        tries = 0
         CalcMenuMaskFlags(partialdata)
         partialdata(5) = MainMDI.norberel.SelectedCM
         bytearr = BitConverter.GetBytes(MainMDI.norberel.AveragingTime)
@@ -682,16 +680,15 @@ L0:
             packetstr = CalculateChecksumandReturnString("PPR" & packetdata, cmdlen)
             ' Clears both bridge buffers before each try so stale bytes are not read as the reply.
             HID_UART_STATUS = HidUart_FlushBuffers(HID_UART_HANDLE, 1, 1)
-            Dim datawrittensucess As String = WriteCommandToUSB(packetstr, 6)
+            Dim reply As String = WriteCommandToUSB(packetstr, 6)
             ' An empty reply skips the check and counts as a failed try.
-            If Len(datawrittensucess) = 0 Then GoTo Loop1
-            If SendStringToBufferAndVerifyChecksum(datawrittensucess, UartInBuffer) And datawrittensucess.Contains("OK") Then
-                datawt = True
+            If Len(reply) = 0 Then GoTo NextTry
+            If SendStringToBufferAndVerifyChecksum(reply, UartInBuffer) And reply.Contains("OK") Then
                 Return True
             End If
-Loop1:
-            puttime += 1
-        Loop Until puttime > 2 Or datawt = True
+NextTry:
+            tries += 1
+        Loop Until tries > 2
         Return False
     End Function
 
@@ -705,11 +702,11 @@ Loop1:
         '                3 = From start to end of specified date
 
         'this function downloads data into a binary file meant for processing
-        Dim sm, em As UInt32
+        Dim startPointer, endPointer As UInt32
         Dim nop As UInt32 'number of packets
         Dim pn As UInt32    'packet number
-        Dim pn2 As UInt16
-        On Error GoTo L0
+        Dim firstPacket As UInt16
+        On Error GoTo errhandler
         Dim bw As New BinaryWriter(File.Open(SaveBinfilename, FileMode.Create))
         If downloadtype = DOWNLOAD_ALL Then
 
@@ -735,7 +732,7 @@ Loop1:
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
                 Else
-                    GoTo L0
+                    GoTo errhandler
                 End If
             Next pn
             bw.Close()
@@ -761,14 +758,14 @@ Loop1:
             ' Pointers are 24-bit, so pointer >> 8 is at most 65535 and fits UInt16. The first
             ' packet starts at the boundary below the start pointer and may hold older data;
             ' ReadParseBinFile skips that part using start Mod 256.
-            pn2 = MemoryPointerLastDownload >> 8 'changed from bytes to packets
+            firstPacket = MemoryPointerLastDownload >> 8 'changed from bytes to packets
             For pn = 0 To nop - 1
-                If DownloadPacket(pn2 + pn) Then
+                If DownloadPacket(firstPacket + pn) Then
                     MainMDI.pbdownload.Value += 1
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
                 Else
-                    GoTo L0
+                    GoTo errhandler
                 End If
             Next pn
             bw.Close()
@@ -776,10 +773,10 @@ Loop1:
         End If
         If downloadtype = DOWNLOAD_DATESELECTIVE Then
             ' Asks the device for the byte pointers matching StartDate and EndDate.
-            If Not GetDataRange(sm, em) Then bw.Close() : Return False
+            If Not GetDataRange(startPointer, endPointer) Then bw.Close() : Return False
 
-            If (em - sm) > 0 Then
-                nop = (em >> 8) - (sm >> 8) + 1
+            If (endPointer - startPointer) > 0 Then
+                nop = (endPointer >> 8) - (startPointer >> 8) + 1
             Else
                 nop = 0
                 bw.Close()
@@ -788,23 +785,23 @@ Loop1:
             MainMDI.pbdownload.Minimum = 0
             MainMDI.pbdownload.Maximum = nop
             MainMDI.pbdownload.Value = 0
-            bw.Write(sm)
-            bw.Write(em)
-            pn2 = sm >> 8 'changed from bytes to packets
+            bw.Write(startPointer)
+            bw.Write(endPointer)
+            firstPacket = startPointer >> 8 'changed from bytes to packets
             For pn = 0 To nop - 1
-                If DownloadPacket(pn2 + pn) Then
+                If DownloadPacket(firstPacket + pn) Then
                     MainMDI.pbdownload.Value += 1
                     Application.DoEvents()
                     bw.Write(UartInBuffer, 6, 256)
                 Else
-                    GoTo L0
+                    GoTo errhandler
                 End If
             Next pn
             bw.Close()
         End If
         bw.Close()
         Return True
-L0:
+errhandler:
         If bw IsNot Nothing Then bw.Close()
         MsgBox("Error While Downloading Data!")
     End Function
@@ -877,14 +874,14 @@ L0:
 
     End Function
 
-    Private Function CalculateChecksumandReturnString(ByVal p1 As String, ByRef cmdlen As UInt16) As String
+    Private Function CalculateChecksumandReturnString(ByVal command As String, ByRef cmdlen As UInt16) As String
         Dim checksumbytearray As Byte()
         Dim pktsize As Integer
         Dim cmdarray As Char()
         'After calculating returns command length
         'Takes command string as input and returns checksum added string
-        pktsize = Len(p1)
-        cmdarray = p1.ToCharArray
+        pktsize = Len(command)
+        cmdarray = command.ToCharArray
         Dim commandchecksum As UInt16
         commandchecksum = 0
         For Each c As Char In cmdarray
@@ -897,7 +894,7 @@ L0:
         ' The checksum is the 16-bit sum of the payload character codes only, without "$" or CR.
         ' Example: "GDT" sums 71+68+84 = 223, so the frame is "$GDT", Chr(0), Chr(223), CR and
         ' cmdlen is 7.
-        CalculateChecksumandReturnString = "$" & p1 & Chr(checksumbytearray(1)) & Chr(checksumbytearray(0)) & Chr(13)
+        CalculateChecksumandReturnString = "$" & command & Chr(checksumbytearray(1)) & Chr(checksumbytearray(0)) & Chr(13)
     End Function
 
     Private Sub TimeoutHandler(sender As Object, e As ElapsedEventArgs)
@@ -910,8 +907,8 @@ L0:
     ''' even when it returns fewer bytes, so length is left to the checksum test.
     ''' </summary>
     Private Function WriteCommandToUSB(ByVal cmd As String, expectedbytes As Integer) As String
-        Dim bytestoread As Integer
         Dim bytesread As Integer
+        Dim byteswritten As Integer
         Dim outdata(1024) As Byte
         Dim indata(1024) As Byte
         Dim commandsuccess As Boolean
@@ -924,14 +921,14 @@ L0:
             outdata(i - 1) = Asc(Mid(cmd, i, 1))
         Next
         Do
-            HID_UART_STATUS = HidUart_Write(HID_UART_HANDLE, outdata, Len(cmd), bytesread)
+            HID_UART_STATUS = HidUart_Write(HID_UART_HANDLE, outdata, Len(cmd), byteswritten)
             If (HID_UART_STATUS) <> 0 Then
                 ParseReturnCodes(HID_UART_STATUS)
                 Return "ERROR"
             Else
                 HID_UART_RxQBytes = 0
                 TimeoutTimer.Enabled = False
-                HID_UART_STATUS = HidUart_Read(HID_UART_HANDLE, indata, expectedbytes, bytestoread)
+                HID_UART_STATUS = HidUart_Read(HID_UART_HANDLE, indata, expectedbytes, bytesread)
                 If (HID_UART_STATUS) <> 0 Then
                     ParseReturnCodes(HID_UART_STATUS)
                     tryi += 1
@@ -941,7 +938,7 @@ L0:
                     TempStringData = ""
                     ' Each received byte becomes one char, so an index into the string equals the
                     ' byte offset in the reply.
-                    For i As Integer = 0 To bytestoread - 1
+                    For i As Integer = 0 To bytesread - 1
                         TempStringData = TempStringData & Chr(indata(i))
                     Next
                 End If
@@ -951,7 +948,7 @@ L0:
         If commandsuccess = True Then
             Return TempStringData
         Else
-            MsgBox("Error in Communication, Received Less/More Bytes Than Expected " & bytestoread)
+            MsgBox("Error in Communication, Received Less/More Bytes Than Expected " & bytesread)
             Return "ERROR"
         End If
     End Function
@@ -1056,13 +1053,12 @@ L0:
     ''' <summary>
     ''' Each byte becomes one char. Padding is kept, and CreateExcel trims it.
     ''' </summary>
-    Private Function ReadStringFromByteArray(ByRef InBuffer As Byte(), ByVal p2 As Integer, ByVal p3 As Integer) As String
-        'p2 is (staring location) : p3 is number of character to be included
-        If (p3 < 1) Then Return 1
+    Private Function ReadStringFromByteArray(ByRef InBuffer As Byte(), ByVal startloc As Integer, ByVal length As Integer) As String
+        If (length < 1) Then Return 1
         Dim i As Integer
         ReadStringFromByteArray = ""
-        For i = 0 To p3 - 1
-            ReadStringFromByteArray = ReadStringFromByteArray + Chr(InBuffer(p2 + i))
+        For i = 0 To length - 1
+            ReadStringFromByteArray = ReadStringFromByteArray + Chr(InBuffer(startloc + i))
         Next
     End Function
 
@@ -1074,12 +1070,8 @@ L0:
         'reads the bin file , parses the data , and loads it in to datarecord list
         'converts the data to proper metric units form
         'fill the memory data structures with the data
-        Dim i As Integer
         Dim bytedata(16) As Byte
-        Dim sitedata As Byte
-        Dim velrev As Short
-        Dim filelengthinbytes, datarecordstartlocinbytes, datarecordlengthinbytes, datarecordstartoffset As UInt32
-        Dim temp As Single
+        Dim datarecordlengthinbytes, datarecordstartoffset As UInt32
         DataRecords.Clear()
         DataRecords.Capacity = 100
         Dim tempdata As NorberelData
@@ -1113,9 +1105,9 @@ L0:
                     tempdata.RecordSelectedCM = bytedata(8)
                     If tempdata.RecordType = True Then
                         ' The meter number indexes the 6-entry flag arrays, so it must be 0..5.
-                        SheetFlagsVelocity(CInt(tempdata.RecordSelectedCM)) = True
+                        SheetFlagsVelocity(tempdata.RecordSelectedCM) = True
                     Else
-                        SheetFlagsCounter(CInt(tempdata.RecordSelectedCM)) = True
+                        SheetFlagsCounter(tempdata.RecordSelectedCM) = True
                     End If
 
                     If tempdata.RecordType = True Then
@@ -1127,9 +1119,8 @@ L0:
                     End If
                     tempdata.RecordAVTime = BytesToUshort(bytedata, 11)
                     tempdata.RecordSite = GetSite(bytedata(13))
-                    temp = bytedata(14)
                     ' Battery is stored in tenths of a volt: 123 becomes 12.3.
-                    tempdata.RecordBatery = temp / 10.0F
+                    tempdata.RecordBatery = bytedata(14) / 10.0F
                     ' 255 marks a set-revolution record; any other value marks a set-time record,
                     ' as shown in the counter sheet's Mode column.
                     If bytedata(15) = 255 Then
