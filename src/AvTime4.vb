@@ -14,8 +14,6 @@ Public Class AvTime4
     Private Sub AvTime4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim borderWidth As Integer
         Dim titleBarHeight As Integer
-        Dim lef As Integer
-        Dim topp As Integer
 
         Me.MdiParent = MainMDI
 
@@ -47,11 +45,8 @@ Public Class AvTime4
         borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
         titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
 
-        lef = Math.Round(((MainMDI.Width - borderWidth) - Me.Width) / 2)
-        topp = Math.Round(((MainMDI.Height - titleBarHeight) - Me.Height) / 2)
-
-        Me.Left = lef
-        Me.Top = topp
+        Me.Left = Math.Round(((MainMDI.Width - borderWidth) - Me.Width) / 2)
+        Me.Top = Math.Round(((MainMDI.Height - titleBarHeight) - Me.Height) / 2)
 
         txtAveragingTime.Text = CStr(MainMDI.norberel.AveragingTime)
 

@@ -9,10 +9,8 @@ Public Class CMCalibration10
 
     Private Sub CMCalibration10_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim centerW As Integer
-        Dim centerL As Integer
-        Dim modalWidth As Integer
-        Dim modalHeight As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
         'setting parent form
         Me.MdiParent = MainMDI
@@ -53,17 +51,14 @@ Public Class CMCalibration10
 
         'Calculate window height and Width
 
-        centerW = (MainMDI.Width - MainMDI.ClientSize.Width)
-        centerL = (MainMDI.Height - MainMDI.ClientSize.Height)
+        borderWidth = (MainMDI.Width - MainMDI.ClientSize.Width)
+        titleBarHeight = (MainMDI.Height - MainMDI.ClientSize.Height)
 
         ' This centres the form inside the MDI client area by removing the frame width first. For
         ' example, with a width of 1000, client width 984 and form width 584, the border is 16 and
         ' Left is (1000-16-584)/2 = 200.
-        modalWidth = Math.Round(Math.Round((MainMDI.Width - centerW - Me.Width) / 2, 0))
-        modalHeight = Math.Round(Math.Round((MainMDI.Height - centerL - Me.Height) / 2, 0))
-
-        Me.Left = modalWidth
-        Me.Top = modalHeight
+        Me.Left = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
 
         'initialisation
 

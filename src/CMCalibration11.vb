@@ -9,7 +9,7 @@ Public Class CMCalibration11
 
     Private Sub CMCalibration11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         MdiParent = MainMDI
-        Dim borderWidth, borderheight, leftPos, topPos As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
 
         ' Outside the wizard, Enter and Esc go to OK and Cancel; in the wizard, to Next and
@@ -38,13 +38,11 @@ Public Class CMCalibration11
 
         '''''middle position start''''''''
         borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
-        borderheight = MainMDI.Height - MainMDI.ClientSize.Height
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
         ' Centres the form in the parent's client area. E.g. parent 1024 wide, 16 of border, form
         ' 584: (1024 - 16 - 584) / 2 = 212.
-        leftPos = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
-        topPos = Math.Round((MainMDI.Height - borderheight - Me.Height) / 2, 0)
-        Me.Left = leftPos
-        Me.Top = topPos
+        Me.Left = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
         '''''''''''''''''''middle end''''''''''''''''''''''''''
 
 

@@ -8,10 +8,8 @@ Public Class CMCalibration12
 
 
     Private Sub CMCalibration12_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim TitleBarWidth As Integer
-        Dim TitleBarHeight As Integer
-        Dim LeftPos As Integer
-        Dim TopPos As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
         ' As an MDI child, Left and Top below are relative to the MainMDI client area.
         Me.MdiParent = MainMDI
@@ -39,12 +37,10 @@ Public Class CMCalibration12
         End If
         ' The frame size is subtracted so the form is centred in the MDI client area. For example,
         ' with MainMDI 1000 wide, client 984 and form 568, Left = (1000 - 16 - 568) / 2 = 208.
-        TitleBarWidth = MainMDI.Width - MainMDI.ClientSize.Width ' calculate Title bar width
-        TitleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height ' calculate Title bar height
-        LeftPos = System.Math.Round((MainMDI.Width - TitleBarWidth - Me.Width) / 2, 0)
-        TopPos = System.Math.Round((MainMDI.Height - TitleBarHeight - Me.Height) / 2, 0)
-        Me.Left = LeftPos
-        Me.Top = TopPos
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width ' calculate border width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height ' calculate Title bar height
+        Me.Left = System.Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = System.Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
         'Display values
 
         cmbNoOfEquations.BeginUpdate()

@@ -8,10 +8,8 @@ Public Class CMCalibration8
 
 
     Private Sub CMCalibration8_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim Height As Integer
-        Dim Width As Integer
-        Dim Left As Integer
-        Dim Top As Integer
+        Dim titleBarHeight As Integer
+        Dim borderWidth As Integer
 
         Me.MdiParent = MainMDI
 
@@ -38,14 +36,12 @@ Public Class CMCalibration8
         End If
 
         ' This is the border and title overhead of the main window, not its client width.
-        Width = MainMDI.Width - MainMDI.ClientSize.Width
-        Height = MainMDI.Height - MainMDI.ClientSize.Height
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
         ' This centres the form inside the client area. For example, a main window 1000 wide with
         ' a client area 984 wide and a form 584 wide gives Left = (984 - 584) / 2 = 200.
-        Left = ((MainMDI.Width - Width) - Me.Width) / 2
-        Top = ((MainMDI.Height - Height) - Me.Height) / 2
-        Me.Left = Left
-        Me.Top = Top
+        Me.Left = ((MainMDI.Width - borderWidth) - Me.Width) / 2
+        Me.Top = ((MainMDI.Height - titleBarHeight) - Me.Height) / 2
 
         Me.cmbNoOfEquations.BeginUpdate()
         cmbNoOfEquations.Items.Add("1")

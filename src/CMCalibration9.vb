@@ -12,9 +12,7 @@ Public Class CMCalibration9
 
     Private Sub CMCalibration9_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Me.MdiParent = MainMDI
-        Dim norberel_width, norberel_height As Integer
-        Dim LeftWithinMDI As Integer
-        Dim TopWithinMDI As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
         If WizardFlag = False Then
             Me.AcceptButton = btnOK
@@ -40,15 +38,11 @@ Public Class CMCalibration9
 
         ' The gap between outer and client size is the parent's border and caption. Subtracting it
         ' centres this form in the client area, e.g. (1024 - 16 - 584) / 2 = 212.
-        norberel_width = MainMDI.Width - MainMDI.ClientSize.Width
-        norberel_height = MainMDI.Height - MainMDI.ClientSize.Height
-        LeftWithinMDI = CInt(Math.Round((MainMDI.Width - norberel_width - Me.Width) / 2, 0))
-        TopWithinMDI = CInt(Math.Round((MainMDI.Height - norberel_height - Me.Height) / 2, 0))
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
 
-
-        Me.Left = LeftWithinMDI
-
-        Me.Top = TopWithinMDI
 
         cmbNoOfEquations.BeginUpdate()
         cmbNoOfEquations.Items.Add("1")

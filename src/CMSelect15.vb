@@ -13,9 +13,8 @@ Public Class CMSelect15
     Private Sub CMSelect15_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'make this form as MDI child
         Me.MdiParent = MainMDI
-        Dim bd_width As Integer
-        Dim bd_height As Integer
-        Dim Main_x, Main_y As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
         If WizardFlag = False Then
             Me.AcceptButton = Me.btnOK
@@ -42,15 +41,12 @@ Public Class CMSelect15
 
         End If
 
-        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
-        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
         ' Centers inside the MDI client area. With width 1024, client width 1008 and form width
         ' 584, the border is 16 and Left is (1024 - 16 - 584) / 2 = 212.
-        Main_x = (MainMDI.Width - bd_width - Me.Width) / 2
-        Main_y = (MainMDI.Height - bd_height - Me.Height) / 2
-
-        Me.Left = Main_x
-        Me.Top = Main_y
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
 
         'popularting combo

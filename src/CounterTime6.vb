@@ -36,7 +36,7 @@ Public Class CounterTime6
 
     Private Sub CounterTime6_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim h, w, x, y As Integer
+        Dim borderWidth, titleBarHeight As Integer
         Me.MdiParent = MainMDI
 
         If WizardFlag = False Then
@@ -60,15 +60,13 @@ Public Class CounterTime6
             btnWizCancel.Location = New Point(300, 270)
         End If
 
-        ' w and h are the parent's border and title sizes, so the form is centred in the client
-        ' area. For example, a 1024x768 parent with a 1008x730 client and a 584x352 form gives x =
-        ' 212 and y = 189.
-        w = (MainMDI.Width - MainMDI.ClientSize.Width)
-        h = (MainMDI.Height - MainMDI.ClientSize.Height)
-        x = Math.Round(((MainMDI.Width - w) - Me.Width) / 2, 0)
-        y = Math.Round(((MainMDI.Height - h) - Me.Height) / 2, 0)
-        Me.Left = x
-        Me.Top = y
+        ' The parent's border and title sizes are taken off, so the form is centred in the client
+        ' area. For example, a 1024x768 parent with a 1008x730 client and a 584x352 form gives Left
+        ' = 212 and Top = 189.
+        borderWidth = (MainMDI.Width - MainMDI.ClientSize.Width)
+        titleBarHeight = (MainMDI.Height - MainMDI.ClientSize.Height)
+        Me.Left = Math.Round(((MainMDI.Width - borderWidth) - Me.Width) / 2, 0)
+        Me.Top = Math.Round(((MainMDI.Height - titleBarHeight) - Me.Height) / 2, 0)
 
         With cmbSelectCounterMode
             .BeginUpdate()

@@ -11,15 +11,15 @@ Public Class DateSelectDownload
     End Sub
 
     Private Sub DateSelectDownload_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim bd_width, bd_height As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel
 
-        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
-        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
-        Me.Left = (MainMDI.Width - bd_width - Me.Width) / 2
-        Me.Top = (MainMDI.Height - bd_height - Me.Height) / 2
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click

@@ -12,10 +12,8 @@ Public Class DisplayKeyboard13
 
 
     Private Sub DisplayKeyboard13_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Xoffset As Integer
-        Dim Yoffset As Integer
-        Dim FrameX As Integer
-        Dim FrameY As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
         'Set the Windows up
         Me.MdiParent = MainMDI
@@ -47,18 +45,14 @@ Public Class DisplayKeyboard13
 
 
         'Find out the offset due to Borders
-        FrameX = MainMDI.Width - MainMDI.ClientSize.Width
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
         ' Centre the form in the parent's client area. For example, a parent 1024 wide with a 1008
-        ' client gives FrameX 16, and a 584-wide form then gets Left (1024 - 16 - 584) / 2 = 212.
-        FrameY = MainMDI.Height - MainMDI.ClientSize.Height
+        ' client gives a border of 16, and a 584-wide form then gets Left (1024 - 16 - 584) / 2 = 212.
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
 
         'Calculate the postion of the Window to be on the centre
-        Xoffset = Math.Round((MainMDI.Width - FrameX - Me.Width) / 2, 0)
-        Yoffset = Math.Round((MainMDI.Height - FrameY - Me.Height) / 2, 0)
-
-        'Show the window
-        Me.Left = Xoffset
-        Me.Top = Yoffset
+        Me.Left = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
 
         'Fetch Current Settings from the NORBEREL
         Select Case MainMDI.norberel.BacklightIntensity

@@ -7,7 +7,7 @@ Public Class MainMDI
     Public norberel As New NORBERELParameters
     Public demoThread As Threading.Thread = Nothing
 
-    Private Sub Form1_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub MainMDI_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         Call CloseAndSaveHandleStatus()
     End Sub
 
@@ -49,7 +49,7 @@ Public Class MainMDI
 
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainMDI_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Disabled at load so nothing reaches the device before Connect.
         OperationsToolStripMenuItem.Enabled = False
         Me.CenterToScreen()

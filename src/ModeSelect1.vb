@@ -9,7 +9,7 @@ Public Class ModeSelect1
     End Sub
 
     Private Sub ModeSelect1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim p, h, w, c As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
         Me.MdiParent = MainMDI
 
@@ -34,12 +34,10 @@ Public Class ModeSelect1
             btnWizCancel.Location = New Point(300, 270)
         End If
 
-        w = MainMDI.Width - MainMDI.ClientSize.Width
-        h = MainMDI.Height - MainMDI.ClientSize.Height
-        c = Math.Round((MainMDI.Width - w - Me.Width) / 2, 0)
-        p = Math.Round((MainMDI.Height - h - Me.Height) / 2, 0)
-        Me.Left = c
-        Me.Top = p
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = Math.Round((MainMDI.Width - borderWidth - Me.Width) / 2, 0)
+        Me.Top = Math.Round((MainMDI.Height - titleBarHeight - Me.Height) / 2, 0)
 
         If MainMDI.norberel.SelectedMode = Counter Then
             opCounter.Checked = True

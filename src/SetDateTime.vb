@@ -9,15 +9,15 @@ Public Class SetDateTime
     End Sub
 
     Private Sub SetDateTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim bd_width, bd_height As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
         Me.AcceptButton = btnSetTime
         Me.CancelButton = btnClose
 
-        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
-        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
-        Me.Left = (MainMDI.Width - bd_width - Me.Width) / 2
-        Me.Top = (MainMDI.Height - bd_height - Me.Height) / 2
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
         ShowTimes()
     End Sub

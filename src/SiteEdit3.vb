@@ -10,15 +10,15 @@ Public Class SiteEdit3
     End Sub
 
     Private Sub SiteEdit3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim bd_width, bd_height As Integer
+        Dim borderWidth, titleBarHeight As Integer
 
         Me.AcceptButton = btnOK
         Me.CancelButton = btnCancel
 
-        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
-        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
-        Me.Left = (MainMDI.Width - bd_width - Me.Width) / 2
-        Me.Top = (MainMDI.Height - bd_height - Me.Height) / 2
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
         Dim names As String() = SiteNames()
         Dim boxes As TextBox() = SiteBoxes()

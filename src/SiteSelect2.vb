@@ -12,10 +12,9 @@ Public Class SiteSelect2
 
 
 
-    Private Sub SiteSelect1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SiteSelect2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim TitleHeight, BorderWidth, MDIWidth, ChildWidth As Int32
-        Dim MDIHeight, ChildHeight, HOff, VOff As Int32
+        Dim titleBarHeight, borderWidth As Int32
 
         ' The MDI parent is set before positioning, so Left and Top are relative to the parent's
         ' client area.
@@ -47,18 +46,12 @@ Public Class SiteSelect2
             Me.btnWizCancel.Location = New Point(300, 270)
         End If
 
-        TitleHeight = MainMDI.Width - MainMDI.ClientSize.Width
-        BorderWidth = MainMDI.Height - MainMDI.ClientSize.Height
-        MDIWidth = MainMDI.Width - TitleHeight
-        ChildWidth = Me.Width
-        MDIHeight = MainMDI.Height - BorderWidth
-        ChildHeight = Me.Height
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
         ' Centres the form, for example (784 - 584) / 2 = 100. The offset goes negative when the
         ' form is larger than the parent.
-        HOff = (Int(MDIWidth - ChildWidth)) / 2
-        VOff = (Int(MDIHeight - ChildHeight)) / 2
-        Me.Left = HOff
-        Me.Top = VOff
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
         cmbSites.BeginUpdate()
         cmbSites.Items.Add(MainMDI.norberel.SiteName1)

@@ -10,22 +10,15 @@ Public Class Wizard14
 
     Private Sub Wizard14_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim TitleHeight, BorderWidth, MDIWidth, ChildWidth As Int32
-        Dim MDIHeight, ChildHeight, HOff, VOff As Int32
+        Dim titleBarHeight, borderWidth As Int32
 
         Me.MdiParent = MainMDI
         Me.AcceptButton = btnWiznext : Me.CancelButton = btnWizCancel
-        TitleHeight = MainMDI.Width - MainMDI.ClientSize.Width
-        BorderWidth = MainMDI.Height - MainMDI.ClientSize.Height
-        MDIWidth = MainMDI.Width - TitleHeight
-        ChildWidth = Me.Width
-        MDIHeight = MainMDI.Height - BorderWidth
-        ChildHeight = Me.Height
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
         ' Centres the form in the MDI parent, the same way as SiteSelect2.
-        HOff = (Int(MDIWidth - ChildWidth)) / 2
-        VOff = (Int(MDIHeight - ChildHeight)) / 2
-        Me.Left = HOff
-        Me.Top = VOff
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
     End Sub
     Private Sub btnWiznext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWiznext.Click

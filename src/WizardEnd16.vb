@@ -8,10 +8,8 @@ Public Class WizardEnd16
 
 
     Private Sub WizardEnd16_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim GWidth As Integer
-        Dim GHeight As Integer
-        Dim LPos As Integer
-        Dim TPos As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
         ' Set before positioning so Left and Top are measured inside the main window's client
         ' area.
@@ -19,16 +17,13 @@ Public Class WizardEnd16
         Me.AcceptButton = btnWiznext
         Me.CancelButton = btnWizCancel
 
-        GWidth = MainMDI.Width - MainMDI.ClientSize.Width
-        GHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
 
         ' Centres within the parent's client area, e.g. a parent 1024 wide with a 1008 client
         ' gives a 16 border, so (1024-16-568)/2 = 220.
-        LPos = Math.Round(((MainMDI.Width - GWidth) - Me.Width) / 2, 0)
-        TPos = Math.Round(((MainMDI.Height - GHeight) - Me.Height) / 2, 0)
-
-        Me.Left = LPos
-        Me.Top = TPos
+        Me.Left = Math.Round(((MainMDI.Width - borderWidth) - Me.Width) / 2, 0)
+        Me.Top = Math.Round(((MainMDI.Height - titleBarHeight) - Me.Height) / 2, 0)
 
     End Sub
 

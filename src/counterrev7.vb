@@ -15,17 +15,13 @@ Public Class CounterRev7
         Me.MdiParent = MainMDI
         Me.AcceptButton = Me.btnOK
         Me.CancelButton = Me.btnCancel
-        Dim bd_width As Integer
-        Dim bd_height As Integer
-        Dim Main_x, Main_y As Integer
+        Dim borderWidth As Integer
+        Dim titleBarHeight As Integer
 
-        bd_width = MainMDI.Width - MainMDI.ClientSize.Width
-        bd_height = MainMDI.Height - MainMDI.ClientSize.Height
-        Main_x = (MainMDI.Width - bd_width - Me.Width) / 2
-        Main_y = (MainMDI.Height - bd_height - Me.Height) / 2
-
-        Me.Left = Main_x
-        Me.Top = Main_y
+        borderWidth = MainMDI.Width - MainMDI.ClientSize.Width
+        titleBarHeight = MainMDI.Height - MainMDI.ClientSize.Height
+        Me.Left = (MainMDI.Width - borderWidth - Me.Width) / 2
+        Me.Top = (MainMDI.Height - titleBarHeight - Me.Height) / 2
 
 
         'Setting old count
