@@ -289,17 +289,17 @@ Public Class CMCalibration11
         ' KeyPress comes before the character is inserted, so the limit is raised here to let a
         ' leading minus into a box that already holds six characters; TextChanged would be too
         ' late.
-        If e.KeyChar = "-" And txtEq1Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq1Constant.SelectionStart = 0 Then
             txtEq1Constant.MaxLength = 7
         End If
     End Sub
     Private Sub txtEq2Constant_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq2Constant.KeyPress
-        If e.KeyChar = "-" And txtEq2Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq2Constant.SelectionStart = 0 Then
             txtEq2Constant.MaxLength = 7
         End If
     End Sub
     Private Sub txtEq3Constant_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq3Constant.KeyPress
-        If e.KeyChar = "-" And txtEq3Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq3Constant.SelectionStart = 0 Then
             txtEq3Constant.MaxLength = 7
         End If
     End Sub

@@ -270,19 +270,19 @@ Public Class CMCalibration8
     Private Sub txtEq1Constant_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq1Constant.KeyPress
         ' KeyPress runs before the character is inserted, so MaxLength must grow here. Otherwise a
         ' minus typed into a full six-character box would be rejected.
-        If e.KeyChar = "-" And txtEq1Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq1Constant.SelectionStart = 0 Then
             Me.txtEq1Constant.MaxLength = 7
         End If
     End Sub
 
     Private Sub txtEq2Constant_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq2Constant.KeyPress
-        If e.KeyChar = "-" And txtEq2Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq2Constant.SelectionStart = 0 Then
             Me.txtEq2Constant.MaxLength = 7
         End If
     End Sub
 
     Private Sub txtEq3Constant_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq3Constant.KeyPress
-        If e.KeyChar = "-" And txtEq3Constant.SelectionStart.ToString = 0 Then
+        If e.KeyChar = "-" And txtEq3Constant.SelectionStart = 0 Then
             Me.txtEq3Constant.MaxLength = 7
         End If
     End Sub

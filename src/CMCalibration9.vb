@@ -274,20 +274,20 @@ Public Class CMCalibration9
     ''' the start fit even when the box is already full.
     ''' </summary>
     Private Sub txtEq1Constant_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq1Constant.KeyPress
-        If (e.KeyChar = "-") And (txtEq1Constant.SelectionStart.ToString = 0) Then
+        If (e.KeyChar = "-") And (txtEq1Constant.SelectionStart = 0) Then
             txtEq1Constant.MaxLength = 7
         End If
 
     End Sub
 
     Private Sub txtEq2Constant_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq2Constant.KeyPress
-        If (e.KeyChar = "-") And (txtEq2Constant.SelectionStart.ToString = 0) Then
+        If (e.KeyChar = "-") And (txtEq2Constant.SelectionStart = 0) Then
             txtEq2Constant.MaxLength = 7
         End If
     End Sub
 
     Private Sub txtEq3Constant_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtEq3Constant.KeyPress
-        If (e.KeyChar = "-") And (txtEq3Constant.SelectionStart.ToString = 0) Then
+        If (e.KeyChar = "-") And (txtEq3Constant.SelectionStart = 0) Then
             txtEq3Constant.MaxLength = 7
         End If
     End Sub

@@ -72,11 +72,8 @@ Public Class CMSelect15
         'user not allowed change selection
         cmbNoOfCM.DropDownStyle = ComboBoxStyle.DropDownList
 
-        Dim selectedindex As Integer = MainMDI.norberel.SelectedCM
-
-        selectedindex = MainMDI.norberel.NoOfCM
         ' Preselects the highest available count. Values outside 1 to 5 keep the first item.
-        Select Case selectedindex
+        Select Case MainMDI.norberel.NoOfCM
             Case 1
                 cmbNoOfCM.SelectedIndex = 0
             Case 2

@@ -73,8 +73,7 @@ Public Class SiteSelect2
 
         ' SelectedSite holds the zero-based index, not the site name.
         MainMDI.norberel.SelectedSite = cmbSites.SelectedIndex
-        Dim X As MsgBoxResult
-        X = MsgBox("You Have selected Site: " & cmbSites.Text)
+        MsgBox("You Have selected Site: " & cmbSites.Text)
         Me.Close()
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click

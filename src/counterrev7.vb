@@ -25,7 +25,7 @@ Public Class CounterRev7
 
 
         'Setting old count
-        txtCounterSetRev.Text = CStr(CUInt(MainMDI.norberel.CounterSetRev))
+        txtCounterSetRev.Text = CStr(MainMDI.norberel.CounterSetRev)
 
     End Sub
 
